@@ -247,8 +247,8 @@ Public Class CompanyDataGrid
 #Region " Users code "
 
 	Private Sub VertScrollBar_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-		' Only an exact VScrollBar passes this check; a subclass of it would not.
-		If sender.GetType.Equals(GetType(System.Windows.Forms.VScrollBar)) Then
+		' Any VScrollBar passes this check, a subclass of it too (Mono's grid uses one).
+		If TypeOf sender Is System.Windows.Forms.VScrollBar Then
 			Dim vsb As ScrollBar = CType(sender, ScrollBar)
 			Dim val As Integer = vsb.Value
 			' True once the thumb's far edge reaches Maximum. For example, Value 40 plus

@@ -18,7 +18,6 @@ Partial Class CompanyExceptionsUserDataGrid
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
     Private Sub InitializeComponent()
-        Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(CompanyExceptionsUserDataGrid))
         Me.CompanyExceptionsDataGrid1 = New CompanyExceptionsDataGrid
         Me.styleProductException = New System.Windows.Forms.DataGridTableStyle
         Me.columnProductExceptionCompanyID = New System.Windows.Forms.DataGridTextBoxColumn
@@ -150,7 +149,7 @@ Partial Class CompanyExceptionsUserDataGrid
         Me.columnProductExceptionExceptionDateRequired.FalseValue = CType(False, Object)
         Me.columnProductExceptionExceptionDateRequired.HeaderText = "Require Date"
         Me.columnProductExceptionExceptionDateRequired.MappingName = "ExceptionDateRequired"
-        Me.columnProductExceptionExceptionDateRequired.NullValue = CType(resources.GetObject("columnProductExceptionExceptionDateRequired.NullValue"), Object)
+        Me.columnProductExceptionExceptionDateRequired.NullValue = System.Convert.DBNull
         Me.columnProductExceptionExceptionDateRequired.TrueValue = CType(True, Object)
         Me.columnProductExceptionExceptionDateRequired.Width = 80
         '
@@ -159,7 +158,7 @@ Partial Class CompanyExceptionsUserDataGrid
         Me.columnProductExceptionExceptionActive.FalseValue = CType(False, Object)
         Me.columnProductExceptionExceptionActive.HeaderText = "Active"
         Me.columnProductExceptionExceptionActive.MappingName = "ExceptionActive"
-        Me.columnProductExceptionExceptionActive.NullValue = CType(resources.GetObject("columnProductExceptionExceptionActive.NullValue"), Object)
+        Me.columnProductExceptionExceptionActive.NullValue = System.Convert.DBNull
         Me.columnProductExceptionExceptionActive.TrueValue = CType(True, Object)
         Me.columnProductExceptionExceptionActive.Width = 48
         '

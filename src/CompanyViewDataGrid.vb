@@ -270,8 +270,8 @@ Public Class CompanyViewDataGrid
 #Region "Paging"
 
     Private Sub VertScrollBar_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        ' The type must match exactly, so a scroll bar of a derived type is ignored.
-        If sender.GetType.Equals(GetType(System.Windows.Forms.VScrollBar)) Then
+        ' A VScrollBar of any derived type passes too, as Mono's grid uses one.
+        If TypeOf sender Is System.Windows.Forms.VScrollBar Then
             Dim vsb As System.Windows.Forms.ScrollBar = CType(sender, System.Windows.Forms.ScrollBar)
             ' The bottom counts as reached when Value plus LargeChange reaches Maximum. With
             ' Maximum 100 and LargeChange 20, any Value of 80 or more loads the next page.

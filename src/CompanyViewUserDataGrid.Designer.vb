@@ -34,7 +34,6 @@ Partial Public Class CompanyViewUserDataGrid
     End Sub
 
     Private Sub InitializeComponent()
-        Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(CompanyViewUserDataGrid))
         Me.CompanyViewDataGrid1 = New SelveDor.Components.CompanyViewDataGrid
         Me.styleCompany = New System.Windows.Forms.DataGridTableStyle
         Me.columnCompanyCompanyID = New System.Windows.Forms.DataGridTextBoxColumn
@@ -201,7 +200,7 @@ Partial Public Class CompanyViewUserDataGrid
         Me.columnCompanyCompanyInactive.FalseValue = False
         Me.columnCompanyCompanyInactive.HeaderText = "Inactive"
         Me.columnCompanyCompanyInactive.MappingName = "CompanyInactive"
-        Me.columnCompanyCompanyInactive.NullValue = resources.GetObject("columnCompanyCompanyInactive.NullValue")
+        Me.columnCompanyCompanyInactive.NullValue = System.Convert.DBNull
         Me.columnCompanyCompanyInactive.ReadOnly = True
         Me.columnCompanyCompanyInactive.TrueValue = True
         Me.columnCompanyCompanyInactive.Width = 64

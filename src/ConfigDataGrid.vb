@@ -229,8 +229,8 @@ Public Class ConfigDataGrid
     'or want to change the inital nuber of records returned 
     'change the fill call and add a ReTrieve Dataset
     Private Sub VertScrollBar_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        ' Exact type match, so a scroll bar of a derived type is ignored.
-        If sender.GetType.Equals(GetType(System.Windows.Forms.VScrollBar)) Then
+        ' A VScrollBar of any derived type passes too, as Mono's grid uses one.
+        If TypeOf sender Is System.Windows.Forms.VScrollBar Then
             Dim myScroll As ScrollBar = CType(sender, ScrollBar)
             Dim tempInt As Integer = myScroll.Value
             ' True once the thumb's far edge reaches Maximum, e.g. Value 80 + LargeChange 20 >=

@@ -31,7 +31,6 @@ Partial Class CustomerSalesRptViewUserDataGrid
 	'It can be modified using the Windows Form Designer.  
 	'Do not modify it using the code editor.
 	Private Sub InitializeComponent()
-		Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(CustomerSalesRptViewUserDataGrid))
 		Me.CustomerSalesRptViewDataGrid1 = New SelveDor.Components.CustomerSalesRptViewDataGrid()
 		Me.styleOrders = New System.Windows.Forms.DataGridTableStyle()
 		Me.columnOrdersOrderID = New System.Windows.Forms.DataGridTextBoxColumn()
@@ -154,7 +153,7 @@ Partial Class CustomerSalesRptViewUserDataGrid
 		Me.columnOrdersOrderInactive.FalseValue = False
 		Me.columnOrdersOrderInactive.HeaderText = "Inactive"
 		Me.columnOrdersOrderInactive.MappingName = "OrderInactive"
-		Me.columnOrdersOrderInactive.NullValue = resources.GetObject("columnOrdersOrderInactive.NullValue")
+		Me.columnOrdersOrderInactive.NullValue = System.Convert.DBNull
 		Me.columnOrdersOrderInactive.ReadOnly = True
 		Me.columnOrdersOrderInactive.TrueValue = True
 		Me.columnOrdersOrderInactive.Width = 64

@@ -222,7 +222,7 @@ Public Class CypherDataGrid
     'or want to change the inital nuber of records returned 
     'change the fill call and add a ReTrieve Dataset
     Private Sub VertScrollBar_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        If sender.GetType.Equals(GetType(System.Windows.Forms.VScrollBar)) Then
+        If TypeOf sender Is System.Windows.Forms.VScrollBar Then
             Dim myScroll As ScrollBar = CType(sender, ScrollBar)
             Dim tempInt As Integer = myScroll.Value
             ' True once Value + LargeChange reaches Maximum, e.g. 80 + 20 >= 100. Each such event

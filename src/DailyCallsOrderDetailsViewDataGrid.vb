@@ -188,8 +188,8 @@ Inherits Deklarit.Components.DeklaritDataGrid
 	
 	Private Sub VertScrollBar_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
 		
-		' Exact type match, so a scroll bar of a derived type is ignored.
-		If sender.GetType().Equals(GetType(System.Windows.Forms.VScrollBar)) Then
+		' A VScrollBar of any derived type passes too, as Mono's grid uses one.
+		If TypeOf sender Is System.Windows.Forms.VScrollBar Then
 			
 			Dim vsb As ScrollBar = sender
 			

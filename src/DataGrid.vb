@@ -162,8 +162,8 @@ Public Class EmployeePositionDataGrid
 		End Try
 	End Sub
 	Private Sub VertScrollBar_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
-		' Only an exact VScrollBar reacts; a subclass of VScrollBar fails this test.
-		If sender.GetType.Equals(GetType(VScrollBar)) Then
+		' Any VScrollBar reacts, a subclass of it too (Mono's grid uses one).
+		If TypeOf sender Is VScrollBar Then
 			Dim vBar As ScrollBar = CType(sender, ScrollBar)
 			Dim currentValue As Integer = vBar.Value
 			' The next page loads once the visible window reaches the end of the scroll range. For
@@ -426,7 +426,7 @@ Public Class EmployeeViewDataGrid
 	Private Sub VertScrollBar_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
 		' The paging rule is the same as in EmployeePositionDataGrid: each trigger adds PageSize
 		' to m_StartRow, and the scroll value is put back afterwards.
-		If sender.GetType.Equals(GetType(VScrollBar)) Then
+		If TypeOf sender Is VScrollBar Then
 			Dim vBar As ScrollBar = CType(sender, ScrollBar)
 			Dim currentValue As Integer = vBar.Value
 			If (vBar.Value + vBar.LargeChange) >= vBar.Maximum Then
@@ -709,7 +709,7 @@ Public Class GroupDataGrid
 		End Try
 	End Sub
 	Private Sub VertScrollBar_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
-		If sender.GetType.Equals(GetType(VScrollBar)) Then
+		If TypeOf sender Is VScrollBar Then
 			Dim vBar As ScrollBar = CType(sender, ScrollBar)
 			Dim currentValue As Integer = vBar.Value
 			If (vBar.Value + vBar.LargeChange) >= vBar.Maximum Then

@@ -256,8 +256,8 @@ Public Class DeliveryRptViewDataGrid
 	''' rows.
 	''' </summary>
 	Private Sub VertScrollBar_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
-		' This is an exact type check, so a scroll bar subclass would not trigger paging.
-		If sender.GetType().Equals(GetType(VScrollbar)) Then
+		' A subclass of VScrollBar triggers paging too (Mono's grid uses one).
+		If TypeOf sender Is VScrollbar Then
 			Dim s As ScrollBar = CType(sender, ScrollBar)
 			Dim scrollValue As Integer = s.Value
 

@@ -243,9 +243,8 @@ Public Class DeliveryViewDataGrid
     End Sub
     Private Sub VertScrollBar_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
 
-        ' Only a sender whose exact type is VScrollBar is handled; a subclass of it does not
-        ' match.
-        If sender.GetType.Equals(GetType(VScrollBar)) Then
+        ' Any VScrollBar sender is handled, a subclass of it too (Mono's grid uses one).
+        If TypeOf sender Is VScrollBar Then
             Dim b As ScrollBar = CType(sender, ScrollBar)
             Dim grid_pos As Integer = b.Value
 

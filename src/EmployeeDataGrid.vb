@@ -299,7 +299,7 @@ Public Class EmployeeDataGrid
     End Sub
     Private Sub VertScrollBar_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
 
-        If sender.GetType.Equals(GetType(VScrollBar)) Then
+        If TypeOf sender Is VScrollBar Then
             Dim b As ScrollBar = CType(sender, ScrollBar)
             Dim grid_pos As Integer = b.Value
 

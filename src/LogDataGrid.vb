@@ -284,8 +284,8 @@ Public Class LogDataGrid : Inherits Deklarit.Components.DeklaritDataGrid
     End Sub
 
     Private Sub VertScrollBar_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
-        ' This is an exact type match, so the handler acts only for a plain VScrollBar.
-        If sender.GetType().Equals(GetType(VScrollBar)) Then
+        ' The handler acts for any VScrollBar, Mono's subclass of it included.
+        If TypeOf sender Is VScrollBar Then
             Dim ScrollValue As Integer
             Dim Bar As ScrollBar = CType(sender, ScrollBar)
             ScrollValue = Bar.Value

@@ -241,8 +241,8 @@ Public Class LogTypeDataGrid : Inherits Deklarit.Components.DeklaritDataGrid
     End Sub
 
     Private Sub VertScrollBar_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
-        ' The handler acts only when the sender's type is exactly VScrollBar.
-        If sender.GetType().Equals(GetType(VScrollBar)) Then
+        ' The handler acts when the sender is a VScrollBar or a subclass of it.
+        If TypeOf sender Is VScrollBar Then
             Dim ScrollValue As Integer
             Dim Bar As ScrollBar = CType(sender, ScrollBar)
             ScrollValue = Bar.Value

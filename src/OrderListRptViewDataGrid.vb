@@ -209,8 +209,8 @@ End If
 ''' page is requested.
 ''' </summary>
 Private Sub VertScrollBar_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
-' Exact type comparison, so a class derived from VScrollBar does not match.
-If sender.GetType.Equals(GetType(System.Windows.Forms.VScrollBar)) Then
+' A class derived from VScrollBar matches too, as Mono's grid uses one.
+If TypeOf sender Is System.Windows.Forms.VScrollBar Then
 Dim scroll As System.Windows.Forms.ScrollBar = CType(sender, System.Windows.Forms.ScrollBar)
 Dim tmp As Integer = scroll.Value
 If (Not scroll.Value + scroll.LargeChange < scroll.Maximum) Then

@@ -204,8 +204,8 @@ End If
 ''' LargeChange 20, Value 80 requests the next page and Value 79 does not.
 ''' </summary>
 Private Sub VertScrollBar_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
-' Exact type test, so subclasses of VScrollBar are ignored.
-If sender.GetType.Equals(GetType(System.Windows.Forms.VScrollBar)) Then
+' Subclasses of VScrollBar pass too, as Mono's grid uses one.
+If TypeOf sender Is System.Windows.Forms.VScrollBar Then
 Dim scroll As System.Windows.Forms.ScrollBar = CType(sender, System.Windows.Forms.ScrollBar)
 Dim tmp As Integer = scroll.Value
 If (Not scroll.Value + scroll.LargeChange < scroll.Maximum) Then

@@ -153,7 +153,7 @@ Public Class OrderTemplateViewDataGrid
 	End Sub
 
 	Private Sub VertScrollBar_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-		If sender.GetType().Equals(GetType(System.Windows.Forms.VScrollBar)) Then
+		If TypeOf sender Is System.Windows.Forms.VScrollBar Then
 			Dim ScrollBar As ScrollBar = CType(sender, ScrollBar)
 			Dim value_orig As Integer = ScrollBar.Value
 			' Fires once the visible window reaches the end. For example, with Maximum 100 and

@@ -28,7 +28,6 @@ Partial Public Class OrderTemplateViewUserDataGrid
   Private columnOrderTemplatesOrderTemplateActive As System.Windows.Forms.DataGridBoolColumn
 
   Private Sub InitializeComponent()
-    Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(OrderTemplateViewUserDataGrid))
     Me.OrderTemplateViewDataGrid1 = New OrderTemplateViewDataGrid
     Me.styleOrderTemplates = New System.Windows.Forms.DataGridTableStyle
     Me.columnOrderTemplatesOrderTemplateID = New System.Windows.Forms.DataGridTextBoxColumn
@@ -130,7 +129,7 @@ Partial Public Class OrderTemplateViewUserDataGrid
     Me.columnOrderTemplatesOrderTemplateActive.FalseValue = False
     Me.columnOrderTemplatesOrderTemplateActive.HeaderText = "Active"
     Me.columnOrderTemplatesOrderTemplateActive.MappingName = "OrderTemplateActive"
-    Me.columnOrderTemplatesOrderTemplateActive.NullValue = resources.GetObject("columnOrderTemplatesOrderTemplateActive.NullValue")
+    Me.columnOrderTemplatesOrderTemplateActive.NullValue = System.Convert.DBNull
     Me.columnOrderTemplatesOrderTemplateActive.ReadOnly = True
     Me.columnOrderTemplatesOrderTemplateActive.TrueValue = True
     Me.columnOrderTemplatesOrderTemplateActive.Width = 48

@@ -191,8 +191,8 @@ Public Class OrderTemplatesDataGrid
 	End Sub
 
 	Private Sub VertScrollBar_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-		' Reacts only to a scroll bar whose type is exactly VScrollBar. Subclasses are ignored.
-		If sender.GetType().Equals(GetType(System.Windows.Forms.VScrollBar)) Then
+		' Reacts to any VScrollBar, subclasses included (Mono's grid uses one).
+		If TypeOf sender Is System.Windows.Forms.VScrollBar Then
 			Dim ScrollBar As ScrollBar = CType(sender, ScrollBar)
 			Dim value_orig As Integer = ScrollBar.Value
 			' Fires once the visible window reaches the end. For example, with Maximum 100 and

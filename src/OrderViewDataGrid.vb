@@ -481,9 +481,8 @@ Public Class OrderViewDataGrid
         End Try
     End Sub
     Private Sub VertScrollBar_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
-        ' Only the exact VScrollBar type passes this check; a subclass of it is ignored as
-        ' well.
-        If Not sender.GetType.Equals(GetType(System.Windows.Forms.VScrollBar)) Then Exit Sub
+        ' Any VScrollBar passes this check, a subclass of it too (Mono's grid uses one).
+        If Not TypeOf sender Is System.Windows.Forms.VScrollBar Then Exit Sub
         Dim myScrollBar As System.Windows.Forms.ScrollBar = sender
         ' The position is saved before loading because adding rows changes the scroll range.
         Dim startRow As Integer = myScrollBar.Value

@@ -20,7 +20,6 @@ Partial Class OrderViewUserDataGrid
     End Sub
 
     Private Sub InitializeComponent()
-        Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(OrderViewUserDataGrid))
         Me.OrderViewDataGrid1 = New SelveDor.Components.OrderViewDataGrid()
         Me.styleOrders = New System.Windows.Forms.DataGridTableStyle()
         Me.columnOrdersOrderID = New System.Windows.Forms.DataGridTextBoxColumn()
@@ -234,7 +233,7 @@ Partial Class OrderViewUserDataGrid
         Me.columnOrdersOrderPackaged.FalseValue = False
         Me.columnOrdersOrderPackaged.HeaderText = "Pack"
         Me.columnOrdersOrderPackaged.MappingName = "OrderPackaged"
-        Me.columnOrdersOrderPackaged.NullValue = resources.GetObject("columnOrdersOrderPackaged.NullValue")
+        Me.columnOrdersOrderPackaged.NullValue = System.Convert.DBNull
         Me.columnOrdersOrderPackaged.ReadOnly = True
         Me.columnOrdersOrderPackaged.TrueValue = True
         Me.columnOrdersOrderPackaged.Width = 48
@@ -244,7 +243,7 @@ Partial Class OrderViewUserDataGrid
         Me.columnOrdersOrderHalfPackaged.FalseValue = False
         Me.columnOrdersOrderHalfPackaged.HeaderText = "H.Pack"
         Me.columnOrdersOrderHalfPackaged.MappingName = "OrderHalfPackaged"
-        Me.columnOrdersOrderHalfPackaged.NullValue = resources.GetObject("columnOrdersOrderHalfPackaged.NullValue")
+        Me.columnOrdersOrderHalfPackaged.NullValue = System.Convert.DBNull
         Me.columnOrdersOrderHalfPackaged.ReadOnly = True
         Me.columnOrdersOrderHalfPackaged.TrueValue = True
         Me.columnOrdersOrderHalfPackaged.Width = 48
@@ -254,7 +253,7 @@ Partial Class OrderViewUserDataGrid
         Me.columnOrdersOrderReady.FalseValue = False
         Me.columnOrdersOrderReady.HeaderText = "Ready"
         Me.columnOrdersOrderReady.MappingName = "OrderReady"
-        Me.columnOrdersOrderReady.NullValue = resources.GetObject("columnOrdersOrderReady.NullValue")
+        Me.columnOrdersOrderReady.NullValue = System.Convert.DBNull
         Me.columnOrdersOrderReady.ReadOnly = True
         Me.columnOrdersOrderReady.TrueValue = True
         Me.columnOrdersOrderReady.Width = 48
@@ -264,7 +263,7 @@ Partial Class OrderViewUserDataGrid
         Me.columnOrdersOrderInactive.FalseValue = False
         Me.columnOrdersOrderInactive.HeaderText = "Inactive"
         Me.columnOrdersOrderInactive.MappingName = "OrderInactive"
-        Me.columnOrdersOrderInactive.NullValue = resources.GetObject("columnOrdersOrderInactive.NullValue")
+        Me.columnOrdersOrderInactive.NullValue = System.Convert.DBNull
         Me.columnOrdersOrderInactive.ReadOnly = True
         Me.columnOrdersOrderInactive.TrueValue = True
         Me.columnOrdersOrderInactive.Width = 48
@@ -274,7 +273,7 @@ Partial Class OrderViewUserDataGrid
         Me.columnOrdersOrderExported.FalseValue = False
         Me.columnOrdersOrderExported.HeaderText = "Exported"
         Me.columnOrdersOrderExported.MappingName = "OrderExported"
-        Me.columnOrdersOrderExported.NullValue = resources.GetObject("columnOrdersOrderExported.NullValue")
+        Me.columnOrdersOrderExported.NullValue = System.Convert.DBNull
         Me.columnOrdersOrderExported.ReadOnly = True
         Me.columnOrdersOrderExported.TrueValue = True
         Me.columnOrdersOrderExported.Width = 48

@@ -226,8 +226,8 @@ Public Class OrdersDataGrid
   End Sub
 
  Private Sub VertScrollBar_ValueChanged(sender As Object, e As EventArgs)
-		' Matches the exact VScrollBar type only, so a subclass of VScrollBar is ignored.
-		If sender.GetType().Equals(GetType(System.Windows.Forms.VScrollBar)) Then
+		' Matches any VScrollBar, a subclass of it too (Mono's grid uses one).
+		If TypeOf sender Is System.Windows.Forms.VScrollBar Then
    Dim scrollBar As System.Windows.Forms.ScrollBar = sender
    Dim scrollBarValue As Integer = scrollBar.Value
    ' True when the thumb reaches the bottom. For example, with Maximum 100 and LargeChange 20, a

@@ -278,7 +278,7 @@ Public Class PickingSlipViewDataGrid
             'moves right down to maximum. Because this resets the value again, this take care of 
             'stopping the infinite loop that this would cause.
 
-            If (sender.GetType().Equals(GetType(System.Windows.Forms.VScrollBar))) Then
+            If (TypeOf sender Is System.Windows.Forms.VScrollBar) Then
                   ' The exact-type test above uses Equals on the Type, so a scroll bar of a
                   ' class derived from VScrollBar is ignored by this handler.
                   Dim scrollBar1 As System.Windows.Forms.ScrollBar = CType(sender, System.Windows.Forms.ScrollBar)

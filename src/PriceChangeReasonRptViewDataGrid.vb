@@ -252,7 +252,7 @@ Public Class PriceChangeReasonRptViewDataGrid
             'moves right down to maximum. Because this resets the value again, this take care of 
             'stopping the infinite loop that this would cause.
 
-            If (sender.GetType().Equals(GetType(System.Windows.Forms.VScrollBar))) Then
+            If (TypeOf sender Is System.Windows.Forms.VScrollBar) Then
                   ' The exact-type test above ignores scroll bars of classes derived from
                   ' VScrollBar.
                   Dim scrollBar1 As System.Windows.Forms.ScrollBar = CType(sender, System.Windows.Forms.ScrollBar)

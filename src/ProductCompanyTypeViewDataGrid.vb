@@ -170,8 +170,8 @@ Partial Public Class ProductCompanyTypeViewDataGrid
 
 
   Private Sub VertScrollBar_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-    ' Only an exact VScrollBar counts; the horizontal bar and any subclass are ignored.
-    If sender.GetType.Equals(GetType(System.Windows.Forms.VScrollBar)) Then
+    ' Any VScrollBar counts, subclasses included; the horizontal bar is ignored.
+    If TypeOf sender Is System.Windows.Forms.VScrollBar Then
       Dim sb As System.Windows.Forms.ScrollBar = sender
       Dim lastVal As Integer = sb.Value
       ' True once the thumb reaches the bottom, e.g. Value 40, LargeChange 20, Maximum 60. The

@@ -333,8 +333,8 @@ Public Class ProductDataGrid
 
     Private Sub VertScrollBar_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        ' An exact type match, so a scroll bar of a class derived from VScrollBar is ignored.
-        If sender.GetType.Equals(GetType(VScrollBar)) Then
+        ' A scroll bar of a class derived from VScrollBar matches too (Mono's grid uses one).
+        If TypeOf sender Is VScrollBar Then
 
             Dim scroll As ScrollBar = sender
             ' Captured before ReFill so the user's scroll position survives the extra rows. If

@@ -199,8 +199,8 @@ Public Class ProductGroupDataGrid
 
     Private Sub VertScrollBar_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        ' Exact type match: only a plain VScrollBar passes, not a subclass.
-        If sender.GetType().Equals(GetType(VScrollBar)) Then
+        ' Any VScrollBar passes, a subclass too (Mono's grid uses one).
+        If TypeOf sender Is VScrollBar Then
             Dim scroll As ScrollBar = CType(sender, ScrollBar)
             Dim v As Integer = scroll.Value
             ' True once the thumb is within one LargeChange of Maximum. With PageSize 60, the

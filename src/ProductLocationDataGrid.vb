@@ -198,8 +198,8 @@ Public Class ProductLocationDataGrid
 
     Private Sub VertScrollBar_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        ' Compares exact types, so a class derived from VScrollBar is ignored.
-        If sender.GetType().Equals(GetType(VScrollBar)) Then
+        ' A class derived from VScrollBar passes too, as Mono's grid uses one.
+        If TypeOf sender Is VScrollBar Then
             Dim scroll As ScrollBar = CType(sender, ScrollBar)
             Dim v As Integer = scroll.Value
             ' Reached when Value plus LargeChange is at least Maximum. With PageSize 60,

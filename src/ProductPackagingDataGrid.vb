@@ -196,8 +196,8 @@ Public Class ProductPackagingDataGrid
 
     Private Sub VertScrollBar_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        ' Exact type equality, so a subclass of VScrollBar does not qualify.
-        If sender.GetType().Equals(GetType(VScrollBar)) Then
+        ' A subclass of VScrollBar qualifies too, as Mono's grid uses one.
+        If TypeOf sender Is VScrollBar Then
             Dim scroll As ScrollBar = CType(sender, ScrollBar)
             Dim v As Integer = scroll.Value
             ' Fires once Value plus LargeChange reaches Maximum. With PageSize 60, the pages

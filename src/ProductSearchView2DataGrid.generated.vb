@@ -77,7 +77,7 @@ Public Class ProductSearchView2DataGrid
     ''' DefaultValue only tells the designer what not to serialize. It must match the
     ''' initializer of m_FillByPage, or the designer writes or drops the wrong value.
     ''' </summary>
-    <ComponentModel.DefaultValue(True)> _
+    <System.ComponentModel.DefaultValue(True)> _
     Public Overridable Property FillByPage() As Boolean
         Get
             Return m_FillByPage
@@ -89,7 +89,7 @@ Public Class ProductSearchView2DataGrid
     ''' <summary>
     ''' Must match the initializer of m_PageSize for the same reason as FillByPage.
     ''' </summary>
-    <ComponentModel.DefaultValue(60)> _
+    <System.ComponentModel.DefaultValue(60)> _
     Public Overridable Property PageSize() As Integer
         Get
             Return m_PageSize
@@ -221,11 +221,11 @@ Public Class ProductSearchView2DataGrid
     End Sub
     Protected m_StartRow As Integer = 0
     ''' <summary>
-    ''' Only a sender of exactly type VScrollBar is handled, so the horizontal bar never
+    ''' Only a VScrollBar sender, a subclass included, is handled, so the horizontal bar never
     ''' triggers paging.
     ''' </summary>
     Private Sub VertScrollBar_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        If sender.GetType.Equals(GetType(VScrollBar)) Then
+        If TypeOf sender Is VScrollBar Then
             Dim scroll As ScrollBar = CType(sender, ScrollBar)
             Dim backValue As Integer = scroll.Value
             ' True once the visible part reaches the end of the bar. For example, with Maximum

@@ -39,7 +39,6 @@ Partial Class ProductSearchView2UserDataGrid
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
     Private Sub InitializeComponent()
-        Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(ProductSearchView2UserDataGrid))
         Me.ProductSearchView2DataGrid1 = New SelveDor.Components.ProductSearchView2DataGrid
         Me.styleProduct = New System.Windows.Forms.DataGridTableStyle
         Me.columnProductProductID = New System.Windows.Forms.DataGridTextBoxColumn
@@ -165,7 +164,7 @@ Partial Class ProductSearchView2UserDataGrid
         Me.columnProductProductWeightBased.FalseValue = False
         Me.columnProductProductWeightBased.HeaderText = "WB"
         Me.columnProductProductWeightBased.MappingName = "ProductWeightBased"
-        Me.columnProductProductWeightBased.NullValue = CType(resources.GetObject("columnProductProductWeightBased.NullValue"), Object)
+        Me.columnProductProductWeightBased.NullValue = System.Convert.DBNull
         Me.columnProductProductWeightBased.ReadOnly = True
         Me.columnProductProductWeightBased.TrueValue = True
         Me.columnProductProductWeightBased.Width = 52

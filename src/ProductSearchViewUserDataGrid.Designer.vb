@@ -40,7 +40,6 @@ Partial Class ProductSearchViewUserDataGrid
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
     Private Sub InitializeComponent()
-        Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(ProductSearchViewUserDataGrid))
         Me.ProductSearchViewDataGrid1 = New SelveDor.Components.ProductSearchViewDataGrid
         Me.styleProduct = New System.Windows.Forms.DataGridTableStyle
         Me.columnProductProductID = New System.Windows.Forms.DataGridTextBoxColumn
@@ -176,7 +175,7 @@ Partial Class ProductSearchViewUserDataGrid
         Me.columnProductProductInactive.FalseValue = False
         Me.columnProductProductInactive.HeaderText = "Inactive"
         Me.columnProductProductInactive.MappingName = "ProductInactive"
-        Me.columnProductProductInactive.NullValue = CType(resources.GetObject("columnProductProductInactive.NullValue"), Object)
+        Me.columnProductProductInactive.NullValue = System.Convert.DBNull
         Me.columnProductProductInactive.ReadOnly = True
         Me.columnProductProductInactive.TrueValue = True
         Me.columnProductProductInactive.Width = 64
@@ -196,7 +195,7 @@ Partial Class ProductSearchViewUserDataGrid
         Me.columnProductProductWeightBased.FalseValue = False
         Me.columnProductProductWeightBased.HeaderText = "WB"
         Me.columnProductProductWeightBased.MappingName = "ProductWeightBased"
-        Me.columnProductProductWeightBased.NullValue = CType(resources.GetObject("columnProductProductWeightBased.NullValue"), Object)
+        Me.columnProductProductWeightBased.NullValue = System.Convert.DBNull
         Me.columnProductProductWeightBased.ReadOnly = True
         Me.columnProductProductWeightBased.TrueValue = True
         Me.columnProductProductWeightBased.Width = 48

@@ -281,7 +281,7 @@ Public Class ProductViewDataGrid
 
     Private Sub VertScrollBar_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
         'Fill grid with new rows if needed
-        If sender.GetType().Equals(GetType(System.Windows.Forms.VScrollBar)) Then
+        If TypeOf sender Is System.Windows.Forms.VScrollBar Then
             Dim vScrollBar As System.Windows.Forms.ScrollBar = DirectCast(sender, System.Windows.Forms.ScrollBar)
             Dim val As Integer = vScrollBar.Value
             ' This is true once the visible block reaches the end of the scroll range. For

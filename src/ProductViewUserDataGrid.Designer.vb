@@ -21,7 +21,6 @@ Partial Class ProductViewUserDataGrid
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(ProductViewUserDataGrid))
         Me.ProductViewDataGrid1 = New SelveDor.Components.ProductViewDataGrid
         Me.styleProduct = New System.Windows.Forms.DataGridTableStyle
         Me.columnProductProductID = New System.Windows.Forms.DataGridTextBoxColumn
@@ -187,7 +186,7 @@ Partial Class ProductViewUserDataGrid
         Me.columnProductProductWeightBased.FalseValue = False
         Me.columnProductProductWeightBased.HeaderText = "WB"
         Me.columnProductProductWeightBased.MappingName = "ProductWeightBased"
-        Me.columnProductProductWeightBased.NullValue = resources.GetObject("columnProductProductWeightBased.NullValue")
+        Me.columnProductProductWeightBased.NullValue = System.Convert.DBNull
         Me.columnProductProductWeightBased.ReadOnly = True
         Me.columnProductProductWeightBased.TrueValue = True
         Me.columnProductProductWeightBased.Width = 64
@@ -197,7 +196,7 @@ Partial Class ProductViewUserDataGrid
         Me.columnProductProductInactive.FalseValue = False
         Me.columnProductProductInactive.HeaderText = "Inactive"
         Me.columnProductProductInactive.MappingName = "ProductInactive"
-        Me.columnProductProductInactive.NullValue = resources.GetObject("columnProductProductInactive.NullValue")
+        Me.columnProductProductInactive.NullValue = System.Convert.DBNull
         Me.columnProductProductInactive.ReadOnly = True
         Me.columnProductProductInactive.TrueValue = True
         Me.columnProductProductInactive.Width = 72

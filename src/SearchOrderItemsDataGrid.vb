@@ -243,8 +243,8 @@ Public Class SearchOrderItemsDataGrid
 
 #Region " Scrollbar Value Changed "
 	Private Sub VertScrollBar_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-		' Only a sender of exactly the VScrollBar type is handled. Other senders are ignored.
-		If sender.GetType().Equals(GetType(Windows.Forms.VScrollBar)) Then
+		' Only a VScrollBar sender, a subclass included, is handled. Other senders are ignored.
+		If TypeOf sender Is Windows.Forms.VScrollBar Then
 			Dim verSB As ScrollBar = DirectCast(sender, ScrollBar)
 			Dim prevValue As Integer = verSB.Value
 			' True once the visible part reaches the end of the bar. For example, with Maximum

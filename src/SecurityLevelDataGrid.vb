@@ -238,8 +238,8 @@ Public Class SecurityLevelDataGrid
 
 #Region " Scrollbar Value Changed "
 	Private Sub VertScrollBar_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-		' Only a sender of exactly the VScrollBar type is handled.
-		If sender.GetType().Equals(GetType(Windows.Forms.VScrollBar)) Then
+		' Only a VScrollBar sender, a subclass included, is handled.
+		If TypeOf sender Is Windows.Forms.VScrollBar Then
 			Dim verSB As ScrollBar = DirectCast(sender, ScrollBar)
 			Dim prevValue As Integer = verSB.Value
 			' True once the visible part reaches the end of the bar. For example, with Maximum

@@ -21,7 +21,6 @@ Partial Class SecurityLevelUserDataGrid
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(SecurityLevelUserDataGrid))
         Me.SecurityLevelDataGrid1 = New SelveDor.Components.SecurityLevelDataGrid
         Me.styleSecurityLevelDetails = New System.Windows.Forms.DataGridTableStyle
         Me.columnSecurityLevelDetailsSecurityLevelForm = New System.Windows.Forms.DataGridTextBoxColumn
@@ -135,7 +134,7 @@ Partial Class SecurityLevelUserDataGrid
         Me.columnSecurityLevelSecurityLevelActive.FalseValue = False
         Me.columnSecurityLevelSecurityLevelActive.HeaderText = "Active"
         Me.columnSecurityLevelSecurityLevelActive.MappingName = "SecurityLevelActive"
-        Me.columnSecurityLevelSecurityLevelActive.NullValue = resources.GetObject("columnSecurityLevelSecurityLevelActive.NullValue")
+        Me.columnSecurityLevelSecurityLevelActive.NullValue = System.Convert.DBNull
         Me.columnSecurityLevelSecurityLevelActive.TrueValue = True
         Me.columnSecurityLevelSecurityLevelActive.Width = 48
         '

@@ -171,7 +171,7 @@ Public Class SpecieDataGrid
     End Sub
 
     Private Sub VertScrollBar_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        If sender.GetType.Equals(GetType(VScrollBar)) Then
+        If TypeOf sender Is VScrollBar Then
             Dim verticalBar As ScrollBar = CType(sender, ScrollBar)
 
             Dim oldValue As Integer = verticalBar.Value

@@ -241,8 +241,8 @@ Public Class SuburbDataGrid
 
     Private Sub VertScrollBar_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
 
-        ' The exact-type test means only a plain VScrollBar triggers paging.
-        If sender.GetType.Equals(GetType(VScrollBar)) Then
+        ' Any VScrollBar, a subclass included, triggers paging.
+        If TypeOf sender Is VScrollBar Then
             Dim myBar As ScrollBar = CType(sender, ScrollBar)
             Dim curVal As Integer = myBar.Value
 

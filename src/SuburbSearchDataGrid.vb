@@ -208,7 +208,7 @@ Public Class SuburbSearchDataGrid
 
     Private Sub VertScrollBar_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
 
-        If sender.GetType.Equals(GetType(VScrollBar)) Then
+        If TypeOf sender Is VScrollBar Then
             Dim myBar As ScrollBar = CType(sender, ScrollBar)
             Dim curVal As Integer = myBar.Value
 

@@ -208,8 +208,8 @@ Inherits DeklaritDataGrid
 
 	 ' add event when press vertical scroll bar
 	Private Sub VertScrollBar_ValueChanged(sender As Object, e As EventArgs)
-		' The type must be exactly VScrollBar; a derived scroll bar is ignored.
-		If (sender.GetType().Equals(GetType(System.Windows.Forms.VScrollBar))) Then
+		' Any VScrollBar passes, a derived one too (Mono's grid uses one).
+		If (TypeOf sender Is System.Windows.Forms.VScrollBar) Then
                Dim vsb As System.Windows.Forms.ScrollBar = CType(sender, System.Windows.Forms.ScrollBar)
 			Dim currentValue As Integer = vsb.Value
 

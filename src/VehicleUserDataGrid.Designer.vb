@@ -20,7 +20,6 @@ Partial Class VehicleUserDataGrid
     ' It can be modified using the Windows Form Designer.
     ' Do not modify it using the code editor.
     Private Sub InitializeComponent()
-        Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(VehicleUserDataGrid))
         Me.VehicleDataGrid1 = New VehicleDataGrid
         Me.styleVehicle = New System.Windows.Forms.DataGridTableStyle
         Me.columnVehicleVehicleID = New System.Windows.Forms.DataGridTextBoxColumn
@@ -126,7 +125,7 @@ Partial Class VehicleUserDataGrid
         Me.columnVehicleVehicleInactive.FalseValue = False
         Me.columnVehicleVehicleInactive.HeaderText = "Inactive"
         Me.columnVehicleVehicleInactive.MappingName = "VehicleInactive"
-        Me.columnVehicleVehicleInactive.NullValue = CType(resources.GetObject("columnVehicleVehicleInactive.NullValue"), Object)
+        Me.columnVehicleVehicleInactive.NullValue = System.Convert.DBNull
         Me.columnVehicleVehicleInactive.TrueValue = True
         Me.columnVehicleVehicleInactive.Width = 64
         '

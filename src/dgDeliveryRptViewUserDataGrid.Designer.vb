@@ -166,7 +166,7 @@ Partial Class dgDeliveryRptViewUserDataGrid
     'columnDeliveryDetailsCompanyPostcode
     '
     Me.columnDeliveryDetailsCompanyPostcode.HeaderText = "Postcode"
-    Me.columnDeliveryDetailsCompanyPostcode.MappingName = "CompanyPostcode"
+    Me.columnDeliveryDetailsCompanyPostcode.MappingName = "SuburbPostcode"
     Me.columnDeliveryDetailsCompanyPostcode.ReadOnly = True
     Me.columnDeliveryDetailsCompanyPostcode.Width = 80
     Me.columnDeliveryDetailsCompanyPostcode.Alignment = System.Windows.Forms.HorizontalAlignment.Right

@@ -1,0 +1,42 @@
+Imports Npgsql
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Seeds and reads the test database through the SMS connection string of the tests' config file.
+''' </summary>
+Public Module Db
+    Public ReadOnly ConnectionString As String = System.Configuration.ConfigurationManager.ConnectionStrings("SMS").ConnectionString
+
+    ''' <summary>Runs sql with the parameters @p0, @p1, … and returns the first value, if any.</summary>
+    Public Function Execute(ByVal sql As String, ByVal ParamArray values() As Object) As Object
+        Using connection As New NpgsqlConnection(ConnectionString)
+            connection.Open()
+            Using command As New NpgsqlCommand(sql, connection)
+                For i As Integer = 0 To values.Length - 1
+                    command.Parameters.AddWithValue("p" & i, values(i))
+                Next
+                Return command.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+End Module
+
+Public Module Ui
+    ''' <summary>
+    ''' Shows the control docked in a form, so that its InitLayout and Load run as in a program.
+    ''' </summary>
+    Public Function Show(ByVal control As Control, Optional ByVal height As Integer = 400) As Form
+        Dim form As New Form With {.Width = 600, .Height = height}
+        control.Dock = DockStyle.Fill
+        form.Controls.Add(control)
+        form.Show()
+        Application.DoEvents()
+        Return form
+    End Function
+
+    ''' <summary>The values of one column of the view, in the view's order.</summary>
+    Public Function Column(ByVal view As DataView, ByVal name As String) As Object()
+        Return view.Cast(Of DataRowView).Select(Function(r) r(name)).ToArray()
+    End Function
+End Module
