@@ -27,7 +27,7 @@ PGPASSWORD=sms psql -q -v ON_ERROR_STOP=1 -h localhost -U sms -d sms -f SMSBusin
 dotnet build SelveDorComponents.sln
 export MONO_IOMAP=all
 status=0
-xvfb-run -a mono "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
+timeout 1800 xvfb-run -a mono "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
     tests/bin/Debug/net48/SelveDorComponents.Tests.dll -parallel none -noshadow -xml tests/bin/results.xml || status=$?
 total=$(grep -o 'total="[0-9]*"' tests/bin/results.xml | head -1 | tr -dc 0-9)
 failed=$(grep -o 'failed="[0-9]*"' tests/bin/results.xml | head -1 | tr -dc 0-9)

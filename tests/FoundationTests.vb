@@ -5,7 +5,7 @@ Imports Deklarit.Components
 ''' </summary>
 Public Class FoundationTests
     Public Sub New()
-        Db.Execute("DELETE FROM ""Employee""; DELETE FROM ""EmployeePosition""; DELETE FROM ""Group""")
+        Db.Execute("TRUNCATE ""Employee"", ""EmployeePosition"", ""Group"" CASCADE")
     End Sub
 
     Private Shared Function AddPosition(ByVal name As String) As Integer
