@@ -277,7 +277,7 @@ Friend Module DataSetTables
         table.PrimaryKey = key.Split(","c).Select(Function(name) table.Columns(name.Trim())).ToArray()
         ' A single whole-number key of a new row counts down from -1 until the database gives it
         ' its own on saving.
-        If table.PrimaryKey.Length = 1 AndAlso table.PrimaryKey(0).DataType Is GetType(Int32) Then
+        If table.PrimaryKey.Length = 1 AndAlso {GetType(Int16), GetType(Int32)}.Contains(table.PrimaryKey(0).DataType) Then
             table.PrimaryKey(0).AutoIncrement = True
             table.PrimaryKey(0).AutoIncrementSeed = -1
             table.PrimaryKey(0).AutoIncrementStep = -1
