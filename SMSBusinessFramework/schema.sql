@@ -360,3 +360,21 @@ CREATE TABLE "DeliveryDetails" (
     "DeliveryInstructions" text,
     PRIMARY KEY ("DeliveryID", "OrderID")
 );
+
+-- Views of A
+
+CREATE VIEW "EmployeeList" AS
+SELECT e."EmployeeID", e."EmployeeFirstName", e."EmployeeLastName", e."EmployeePhone", e."EmployeePositionID",
+       p."EmployeePosition", e."EmployeeNote", e."EmployeeDomainUser", e."SecurityLevelID", s."SecurityLevelDescription",
+       e."EmployeeMaster", e."EmployeeInactive"
+FROM "Employee" e LEFT JOIN "EmployeePosition" p ON p."EmployeePositionID" = e."EmployeePositionID"
+     LEFT JOIN "SecurityLevel" s ON s."SecurityLevelID" = e."SecurityLevelID";
+
+CREATE VIEW "LogView" AS
+SELECT l."fldLogID", l."fldLogDateTime", l."fldLogTypeID", t."fldLogTypeDescription", l."fldLogDescription",
+       l."EmployeeID", e."EmployeeFirstName", e."EmployeeLastName"
+FROM "Log" l LEFT JOIN "LogType" t ON t."fldLogTypeID" = l."fldLogTypeID"
+     LEFT JOIN "Employee" e ON e."EmployeeID" = l."EmployeeID";
+
+CREATE VIEW "SuburbSearch" AS
+SELECT "SuburbID", "SuburbName", "SuburbPostcode" FROM "Suburb";
