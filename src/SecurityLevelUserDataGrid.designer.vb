@@ -61,7 +61,6 @@ Partial Class SecurityLevelUserDataGrid
         Me.SecurityLevelDataGrid1.SelectionForeColor = System.Drawing.Color.WhiteSmoke
         Me.SecurityLevelDataGrid1.Size = New System.Drawing.Size(512, 324)
         Me.SecurityLevelDataGrid1.TabIndex = 0
-        Me.SecurityLevelDataGrid1.TableStyles.AddRange(New System.Windows.Forms.DataGridTableStyle() {Me.styleSecurityLevelDetails, Me.styleSecurityLevel})
         Me.SecurityLevelDataGrid1.Tag = "SecurityLevel"
         '
         'styleSecurityLevelDetails
@@ -147,6 +146,8 @@ Partial Class SecurityLevelUserDataGrid
         '
         'SecurityLevelUserDataGrid
         '
+        ' Added once both styles have their mapping names: Mono refuses a second style of the same (empty) name.
+        Me.SecurityLevelDataGrid1.TableStyles.AddRange(New System.Windows.Forms.DataGridTableStyle() {Me.styleSecurityLevelDetails, Me.styleSecurityLevel})
         Me.Controls.Add(Me.SecurityLevelDataGrid1)
         Me.Name = "SecurityLevelUserDataGrid"
         Me.Size = New System.Drawing.Size(512, 324)
