@@ -51,6 +51,16 @@ Public Class FoundationTests
     End Sub
 
     <Fact>
+    Public Sub AGridOnItsOwnShowsTheRowsItFilledWhenLaidOut()
+        Db.Execute("INSERT INTO ""Group"" (""GroupName"") VALUES ('Retail'), ('Wholesale'), ('Export')")
+        Dim grid As New SelveDor.Components.GroupDataGrid
+        Using Ui.Show(grid)
+            ' The three rows and the row for a new one.
+            Assert.Equal(4, grid.VisibleRowCount)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub EmployeeViewParametersSelectEmployees()
         Dim driver As Integer = AddPosition("Driver")
         Dim packer As Integer = AddPosition("Packer")

@@ -92,6 +92,17 @@ Public Class DeklaritDataGrid
 		End Try
 	End Sub
 
+	''' <summary>
+	''' Rows filled while the grid was laid out, before it had a window, are counted again once it
+	''' has one: Mono's DataGrid counts its rows only when the list is reset.
+	''' </summary>
+	Protected Overrides Sub OnHandleCreated(ByVal e As EventArgs)
+		MyBase.OnHandleCreated(e)
+		If Me.DataSource IsNot Nothing AndAlso Me.BindingContext IsNot Nothing Then
+			CType(Me.BindingContext(Me.DataSource, Me.DataMember), CurrencyManager).Refresh()
+		End If
+	End Sub
+
 	Protected Overridable Sub ShowMessage(ByVal message As String)
 		MessageBox.Show(Me.FindForm(), message, Me.Name, MessageBoxButtons.OK, MessageBoxIcon.Warning)
 	End Sub
