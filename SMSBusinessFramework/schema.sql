@@ -360,3 +360,48 @@ CREATE TABLE "DeliveryDetails" (
     "DeliveryInstructions" text,
     PRIMARY KEY ("DeliveryID", "OrderID")
 );
+
+-- Views of B
+
+CREATE VIEW "CompanyList" AS
+SELECT c.*, s."SuburbName", s."SuburbPostcode", st."StateName", t."CompanyTypeDesc", g."GroupName"
+FROM "Company" c LEFT JOIN "Suburb" s ON s."SuburbID" = c."SuburbID" LEFT JOIN "State" st ON st."StateID" = c."StateID"
+     LEFT JOIN "CompanyType" t ON t."CompanyTypeID" = c."CompanyTypeID" LEFT JOIN "Group" g ON g."GroupID" = c."GroupID";
+
+CREATE VIEW "CompanyView" AS
+SELECT c."CompanyID", c."CompanyCode", c."CompanyName", c."CompanyTel", t."CompanyTypeDesc", c."CompanyAddress", s."SuburbName", st."StateName",
+       s."SuburbPostcode", c."CompanyWebsite", c."CompanyPricingLevel", c."CompanyTruckRunNo", c."CompanyDeliveryPriority", c."CompanyTerminalNo",
+       c."CompanyInactive"
+FROM "Company" c LEFT JOIN "CompanyType" t ON t."CompanyTypeID" = c."CompanyTypeID" LEFT JOIN "Suburb" s ON s."SuburbID" = c."SuburbID"
+     LEFT JOIN "State" st ON st."StateID" = c."StateID";
+
+CREATE VIEW "CompanyContactView" AS
+SELECT k."CompanyID", c."CompanyName", k."CompanyContactID", k."CompanyContactFirstName", k."CompanyContactLastName", k."CompanyContactNo",
+       k."CompanyFaxNo", k."CompanyEmail", k."CompanyContactInactive"
+FROM "CompanyContact" k JOIN "Company" c ON c."CompanyID" = k."CompanyID";
+
+CREATE VIEW "CompanyExceptions" AS
+SELECT e."CompanyID", e."ProductID", p."ProductPLUCode", p."ProductDescription", e."ExceptionPrice", e."ExceptionStartDate", e."ExceptionEndDate",
+       e."ExceptionDateRequired", e."ExceptionActive"
+FROM "ProductException" e JOIN "Product" p ON p."ProductID" = e."ProductID";
+
+-- The weekday flags that the data set leaves out and the company's inactive flag are here to filter on.
+CREATE VIEW "DailyCall" AS
+SELECT c."CompanyName", k."CompanyContactID", k."CompanyContactFirstName", k."CompanyContactLastName", k."CompanyContactNo",
+       k."CompanyContactMonday", k."CompanyContactTuesday", k."CompanyContactWednesday", k."CompanyContactThursday", k."CompanyContactFriday",
+       k."CompanyContactCallTime", k."CompanyContactInactive", k."CompanyContactCompleted",
+       k."CompanyContactSunday", k."CompanyContactSaturday", c."CompanyInactive"
+FROM "CompanyContact" k JOIN "Company" c ON c."CompanyID" = k."CompanyID";
+
+CREATE VIEW "DailyCallsOrderDetailsView" AS
+SELECT d."OrderID", d."ProductID", p."ProductPLUCode", p."ProductEANBarcode", p."ProductDescription", p."CyhperType", t."ProductType",
+       g."ProductPackaging", d."OrderItemType", d."ItemUnitPrice", d."ItemQuantity",
+       d."ItemUnitPrice" * (CASE WHEN d."OrderItemWeightBased" THEN d."OrderItemWeight" ELSE d."ItemQuantity" END) AS "ItemTotalPrice",
+       d."OrderItemWeight"
+FROM "OrdersDetails" d JOIN "Product" p ON p."ProductID" = d."ProductID" LEFT JOIN "ProductType" t ON t."ProductTypeID" = p."ProductTypeID"
+     LEFT JOIN "ProductPackaging" g ON g."ProductPackagingID" = p."ProductPackagingID";
+
+CREATE VIEW "DailyExtraCall" AS
+SELECT c."CompanyName", k."CompanyContactID", k."CompanyContactFirstName", k."CompanyContactLastName", k."CompanyContactNo",
+       k."CompanyContactAnotherCallDateTime", k."CompanyContactInactive", k."CompanyContactCompleted"
+FROM "CompanyContact" k JOIN "Company" c ON c."CompanyID" = k."CompanyID";
