@@ -360,3 +360,41 @@ CREATE TABLE "DeliveryDetails" (
     "DeliveryInstructions" text,
     PRIMARY KEY ("DeliveryID", "OrderID")
 );
+
+-- Views of C
+
+CREATE VIEW "ProductCompanyTypeView" AS
+SELECT p."ProductID", p."ProductPLUCode", p."ProductEANBarcode", p."ProductDescription", p."CyhperType", ct."CompanyTypeDesc",
+       t."ProductType", k."ProductPackaging", p."ProductPrice", p."ProductWeightBased", p."ProductInactive"
+FROM "Product" p
+LEFT JOIN "CompanyType" ct ON ct."CompanyTypeID" = p."CompanyTypeID"
+LEFT JOIN "ProductType" t ON t."ProductTypeID" = p."ProductTypeID"
+LEFT JOIN "ProductPackaging" k ON k."ProductPackagingID" = p."ProductPackagingID";
+
+CREATE VIEW "ProductSearchView" AS
+SELECT p."ProductID", p."ProductPLUCode", p."ProductEANBarcode", p."ProductAccountingCode", p."ProductTypeID", t."ProductType",
+       p."ProductDescription", p."ProductPackagingID", k."ProductPackaging", p."ProductInactive", p."ProductPrice",
+       p."PriceLvl1", p."PriceLvl2", p."PriceLvl3", p."PriceLvl4", p."PriceLvl5", p."PriceLvl6", p."PriceLvl7", p."PriceLvl8", p."PriceLvl9", p."PriceLvl10",
+       p."PriceLvl11", p."PriceLvl12", p."PriceLvl13", p."PriceLvl14", p."PriceLvl15", p."PriceLvl16", p."PriceLvl17", p."PriceLvl18", p."PriceLvl19", p."PriceLvl20",
+       p."ProductWeightBased"
+FROM "Product" p
+LEFT JOIN "ProductType" t ON t."ProductTypeID" = p."ProductTypeID"
+LEFT JOIN "ProductPackaging" k ON k."ProductPackagingID" = p."ProductPackagingID";
+
+CREATE VIEW "ProductSearchView2" AS
+SELECT p."ProductID", p."ProductPLUCode", p."ProductEANBarcode", p."ProductAccountingCode", p."ProductDescription", t."ProductType",
+       k."ProductPackaging", p."ProductWeightBased", p."ProductPrice", p."ProductInactive"
+FROM "Product" p
+LEFT JOIN "ProductType" t ON t."ProductTypeID" = p."ProductTypeID"
+LEFT JOIN "ProductPackaging" k ON k."ProductPackagingID" = p."ProductPackagingID";
+
+CREATE VIEW "ProductView" AS
+SELECT p."ProductID", p."ProductPLUCode", p."ProductEANBarcode", p."ProductAccountingCode", p."ProductDescription", ct."CompanyTypeDesc",
+       t."ProductType", a."ProductAreaDescription", g."ProductGroupDescription", p."CyhperType", p."ProductTypeID", p."ProductPackagingID",
+       k."ProductPackaging", p."ProductPrice", p."ProductWeightBased", p."ProductInactive"
+FROM "Product" p
+LEFT JOIN "CompanyType" ct ON ct."CompanyTypeID" = p."CompanyTypeID"
+LEFT JOIN "ProductType" t ON t."ProductTypeID" = p."ProductTypeID"
+LEFT JOIN "ProductArea" a ON a."ProductAreaID" = p."ProductAreaID"
+LEFT JOIN "ProductGroup" g ON g."ProductGroupID" = p."ProductGroupID"
+LEFT JOIN "ProductPackaging" k ON k."ProductPackagingID" = p."ProductPackagingID";
