@@ -360,3 +360,121 @@ CREATE TABLE "DeliveryDetails" (
     "DeliveryInstructions" text,
     PRIMARY KEY ("DeliveryID", "OrderID")
 );
+
+-- Views of D
+
+-- Order lines with their product's details and their total: unit price times the weight for a
+-- weight-based line, else times the quantity.
+CREATE VIEW "OrdersDetailsList" AS
+SELECT d."OrderID", d."ProductID", p."ProductPLUCode", p."ProductEANBarcode", p."ProductDescription", p."CyhperType", ct."CompanyTypeDesc",
+       pt."ProductType", pp."ProductPackaging", d."OrderItemWeightBased", d."OrderItemType", d."ItemUnitPrice", d."ItemQuantity",
+       d."ItemUnitPrice" * CASE WHEN d."OrderItemWeightBased" THEN d."OrderItemWeight" ELSE d."ItemQuantity" END AS "ItemTotalPrice",
+       d."OrderItemWeight", d."ProductPick", d."PriceChangeReason", d."OrderItemNote", d."InPickingList"
+FROM "OrdersDetails" d
+LEFT JOIN "Product" p ON p."ProductID" = d."ProductID"
+LEFT JOIN "CompanyType" ct ON ct."CompanyTypeID" = p."CompanyTypeID"
+LEFT JOIN "ProductType" pt ON pt."ProductTypeID" = p."ProductTypeID"
+LEFT JOIN "ProductPackaging" pp ON pp."ProductPackagingID" = p."ProductPackagingID";
+
+-- Each order's total weight and cost, and how many lines it has and how many of them are picked.
+CREATE VIEW "OrderTotals" AS
+SELECT o."OrderID", COALESCE(SUM(l."OrderItemWeight"), 0) AS "OrderTotalWeight", COALESCE(SUM(l."ItemTotalPrice"), 0) AS "OrderTotalCost",
+       COUNT(l."OrderID")::integer AS "OrderTotalItemOrdered", COUNT(l."OrderID") FILTER (WHERE l."ProductPick")::integer AS "OrderTotalItemPicked"
+FROM "Orders" o LEFT JOIN "OrdersDetailsList" l ON l."OrderID" = o."OrderID"
+GROUP BY o."OrderID";
+
+CREATE VIEW "OrdersList" AS
+SELECT o."OrderID", o."EmployeeID", o."CompanyID", c."CompanyName", o."OrderNo", o."OrderedDate", t."OrderTotalWeight", t."OrderTotalCost",
+       o."OrderInstructions", o."OrderNote", o."OrderHalfPackaged", o."OrderPackaged", o."OrderPickup", o."OrderCheckoutDate", o."OrderDelivery",
+       o."OrderReady", o."OrderExported", o."OrderInactive"
+FROM "Orders" o
+JOIN "OrderTotals" t ON t."OrderID" = o."OrderID"
+LEFT JOIN "Company" c ON c."CompanyID" = o."CompanyID";
+
+-- OrdersLocationID is there for the location filter.
+CREATE VIEW "OrderView" AS
+SELECT o."OrderID", o."OrderAccountID", e."EmployeeFirstName", e."EmployeeLastName", c."CompanyName", c."CompanyTel", c."CompanyTruckRunNo",
+       f."FreightCompanyDescription", ol."OrdersLocationDescription", o."OrderNo", o."OrderedDate", o."OrderCheckoutDate", t."OrderTotalWeight",
+       t."OrderTotalCost", o."OrderDiscount", t."OrderTotalCost" - COALESCE(o."OrderDiscount", 0) AS "OrderTotalCostWithDiscount",
+       t."OrderTotalItemOrdered", t."OrderTotalItemPicked", o."OrderPackaged", o."OrderHalfPackaged", o."OrderReady", o."OrderInactive",
+       o."OrderExported", o."OrderPrinted", o."OrdersLocationID"
+FROM "Orders" o
+JOIN "OrderTotals" t ON t."OrderID" = o."OrderID"
+LEFT JOIN "Employee" e ON e."EmployeeID" = o."EmployeeID"
+LEFT JOIN "Company" c ON c."CompanyID" = o."CompanyID"
+LEFT JOIN "FreightCompany" f ON f."FreightCompanyID" = o."FreightCompanyID"
+LEFT JOIN "OrdersLocation" ol ON ol."OrdersLocationID" = o."OrdersLocationID";
+
+CREATE VIEW "OrderTemplateView" AS
+SELECT t."OrderTemplateID", t."OrderTemplateDescription", t."CompanyID", c."CompanyName", t."OrderTemplateActive"
+FROM "OrderTemplates" t LEFT JOIN "Company" c ON c."CompanyID" = t."CompanyID";
+
+CREATE VIEW "OrderTemplatesDetailsList" AS
+SELECT d."OrderTemplateID", d."ProductID", p."ProductPLUCode", p."ProductDescription", d."OrderTemplateQty", d."OrderTemplatePrice", d."OrderTemplateNote"
+FROM "OrderTemplatesDetails" d LEFT JOIN "Product" p ON p."ProductID" = d."ProductID";
+
+CREATE VIEW "PickingSlipView" AS
+SELECT l."OrderID", o."EmployeeID", o."CompanyID", c."CompanyName", o."OrderNo", o."OrderedDate", o."OrderInstructions", o."OrderNote",
+       o."OrderHalfPackaged", o."OrderPackaged", o."OrderPickup", o."OrderCheckoutDate", o."OrderInactive", l."ProductID", l."ProductPLUCode",
+       l."ProductEANBarcode", l."ProductDescription", l."CyhperType", l."ProductType", l."ProductPackaging", l."ProductPick", l."OrderItemType",
+       l."ItemUnitPrice", l."ItemQuantity", l."ItemTotalPrice", l."OrderItemWeight", l."OrderItemWeightBased", l."OrderItemNote", l."InPickingList"
+FROM "OrdersDetailsList" l
+JOIN "Orders" o ON o."OrderID" = l."OrderID"
+LEFT JOIN "Company" c ON c."CompanyID" = o."CompanyID";
+
+CREATE VIEW "OrderRptView" AS
+SELECT "OrderID", "EmployeeID", "CompanyID", "CompanyName", "OrderNo", "OrderedDate", "OrderInstructions", "OrderNote", "OrderHalfPackaged",
+       "OrderPackaged", "OrderPickup", "OrderCheckoutDate", "OrderInactive", "ProductID", "ProductPLUCode", "ProductDescription", "ProductType",
+       "ProductPackaging", "ProductPick", "OrderItemType", "ItemUnitPrice", "ItemQuantity", "ItemTotalPrice", "OrderItemWeight", "OrderItemWeightBased"
+FROM "PickingSlipView";
+
+CREATE VIEW "OrderListRptView" AS
+SELECT "OrderID", "EmployeeID", "CompanyID", "CompanyName", "OrderNo", "OrderedDate", "OrderInstructions", "OrderNote", "OrderHalfPackaged",
+       "OrderPackaged", "OrderPickup", "OrderCheckoutDate", "OrderInactive", "ProductID", "ProductPLUCode", "ProductDescription", "ProductType",
+       "ProductPackaging", "OrderItemType", "ItemUnitPrice", "ItemQuantity", "ItemTotalPrice", "OrderItemWeight"
+FROM "PickingSlipView";
+
+-- Only the lines whose price was changed, that is that give a reason.
+CREATE VIEW "PriceChangeReasonRptView" AS
+SELECT d."OrderID", o."CompanyID", c."CompanyName", o."OrderNo", o."OrderedDate", o."EmployeeID", e."EmployeeFirstName", e."EmployeeLastName",
+       d."ProductID", p."ProductPLUCode", p."ProductDescription", d."ItemUnitPrice", d."ItemQuantity", d."PriceChangeReason"
+FROM "OrdersDetails" d
+JOIN "Orders" o ON o."OrderID" = d."OrderID"
+LEFT JOIN "Company" c ON c."CompanyID" = o."CompanyID"
+LEFT JOIN "Employee" e ON e."EmployeeID" = o."EmployeeID"
+LEFT JOIN "Product" p ON p."ProductID" = d."ProductID"
+WHERE d."PriceChangeReason" <> '';
+
+-- ProductID completes the key of a line.
+CREATE VIEW "SearchOrderItems" AS
+SELECT d."OrderID", d."ProductID", o."OrderedDate", o."OrderNo", o."OrderCheckoutDate", c."CompanyName", e."EmployeeFirstName", e."EmployeeLastName",
+       o."OrderNote", o."OrderInstructions", p."ProductPLUCode", d."ItemQuantity", p."ProductDescription", d."OrderItemType", d."OrderItemNote"
+FROM "OrdersDetails" d
+JOIN "Orders" o ON o."OrderID" = d."OrderID"
+LEFT JOIN "Company" c ON c."CompanyID" = o."CompanyID"
+LEFT JOIN "Employee" e ON e."EmployeeID" = o."EmployeeID"
+LEFT JOIN "Product" p ON p."ProductID" = d."ProductID";
+
+CREATE VIEW "CustomerSalesRptView" AS
+SELECT "OrderID", "OrderNo", "CompanyName", "OrderedDate", "OrderTotalWeight", "OrderTotalCost", "OrderInactive"
+FROM "OrdersList";
+
+CREATE VIEW "DeliveryView" AS
+SELECT dd."DeliveryID", d."VehicleID", v."CarPlate", d."EmployeeID", e."EmployeeFirstName", e."EmployeeLastName", d."DeliveryDate", dd."OrderID",
+       o."OrderNo", o."CompanyID", c."CompanyName", c."CompanyAddress", c."SuburbID", s."SuburbName", s."SuburbPostcode", c."StateID", st."StateName",
+       t."OrderTotalWeight", t."OrderTotalCost", o."OrderHalfPackaged", o."OrderPackaged", o."OrderPickup", dd."DeliveryPriority",
+       dd."DeliveryInstructions"
+FROM "DeliveryDetails" dd
+JOIN "Delivery" d ON d."DeliveryID" = dd."DeliveryID"
+LEFT JOIN "Vehicle" v ON v."VehicleID" = d."VehicleID"
+LEFT JOIN "Employee" e ON e."EmployeeID" = d."EmployeeID"
+JOIN "Orders" o ON o."OrderID" = dd."OrderID"
+JOIN "OrderTotals" t ON t."OrderID" = o."OrderID"
+LEFT JOIN "Company" c ON c."CompanyID" = o."CompanyID"
+LEFT JOIN "Suburb" s ON s."SuburbID" = c."SuburbID"
+LEFT JOIN "State" st ON st."StateID" = c."StateID";
+
+CREATE VIEW "DeliveryRptView" AS
+SELECT "DeliveryID", "DeliveryDate", "CarPlate", "EmployeeFirstName", "EmployeeLastName", "DeliveryPriority", "DeliveryInstructions", "OrderID",
+       "OrderNo", "CompanyName", "CompanyAddress", "SuburbName", "StateName", "SuburbPostcode"
+FROM "DeliveryView";
