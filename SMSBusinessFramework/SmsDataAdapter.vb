@@ -1,4 +1,3 @@
-Imports System.Data
 Imports System.Data.Common
 Imports Npgsql
 
