@@ -27,11 +27,6 @@ Public Class CompanyTests
             "(1, 1, false, 3, 2, 0.5), (1, 2, true, 10, 1, 1.5), (2, 1, false, 4, 1, 0)")
     End Sub
 
-    ''' <summary>The values of a column of the view, joined by commas.</summary>
-    Private Shared Function Shown(ByVal view As DataView, ByVal column As String) As String
-        Return String.Join(",", Ui.Column(view, column))
-    End Function
-
     <Theory>
     <InlineData("CompanyUserDataGrid", "CompanyName", "Alpha,Beta,Gamma", "")>
     <InlineData("dgCompanyUserDataGrid", "CompanyName", "Alpha,Beta,Gamma", "")>
@@ -52,7 +47,7 @@ Public Class CompanyTests
         Dim wrapper As Object = Activator.CreateInstance(GetType(SelveDor.Components.CompanyUserDataGrid).Assembly.GetType("SelveDor.Components." & wrapperName, True))
         If setting <> "" Then CallByName(wrapper, setting.Split("="c)(0), CallType.Let, setting.Split("="c)(1))
         Using Ui.Show(DirectCast(wrapper, Control))
-            Assert.Equal(expected, Shown(wrapper.DataView, column))
+            Assert.Equal(expected, Ui.Shown(wrapper.DataView, column))
         End Using
     End Sub
 
@@ -65,16 +60,16 @@ Public Class CompanyTests
         Dim wrapper As New SelveDor.Components.CompanyUserDataGrid With {.FillMethod = fillMethod, .PageSize = 1}
         CallByName(wrapper, filter, CallType.Let, value)
         Using Ui.Show(wrapper)
-            Assert.Equal(expected.Split(","c)(0), Shown(wrapper.DataView, "CompanyName"))
+            Assert.Equal(expected.Split(","c)(0), Ui.Shown(wrapper.DataView, "CompanyName"))
             wrapper.DataGrid.ReFill(1)
-            Assert.Equal(expected, Shown(wrapper.DataView, "CompanyName"))
+            Assert.Equal(expected, Ui.Shown(wrapper.DataView, "CompanyName"))
             wrapper.FillByPage = False
             wrapper.DataGrid.Fill()
-            Assert.Equal(expected, Shown(wrapper.DataView, "CompanyName"))
+            Assert.Equal(expected, Ui.Shown(wrapper.DataView, "CompanyName"))
             ' 0 sets no filter.
             CallByName(wrapper, filter, CallType.Let, 0)
             wrapper.DataGrid.Fill()
-            Assert.Equal("Alpha,Beta,Gamma", Shown(wrapper.DataView, "CompanyName"))
+            Assert.Equal("Alpha,Beta,Gamma", Ui.Shown(wrapper.DataView, "CompanyName"))
         End Using
     End Sub
 
@@ -82,11 +77,11 @@ Public Class CompanyTests
     Public Sub ContactsOfOneCompany()
         Dim wrapper As New SelveDor.Components.dgCompanyContactUserDataGrid With {.FillMethod = "FillByCompanyID", .FillByCompanyIDcompanyID = 1}
         Using Ui.Show(wrapper)
-            Assert.Equal("Ann,Bob", Shown(wrapper.DataView, "CompanyContactFirstName"))
+            Assert.Equal("Ann,Bob", Ui.Shown(wrapper.DataView, "CompanyContactFirstName"))
             wrapper.FillByPage = False
             wrapper.FillByCompanyIDcompanyID = 2
             wrapper.DataGrid.Fill()
-            Assert.Equal("Carl", Shown(wrapper.DataView, "CompanyContactFirstName"))
+            Assert.Equal("Carl", Ui.Shown(wrapper.DataView, "CompanyContactFirstName"))
         End Using
     End Sub
 
@@ -94,11 +89,11 @@ Public Class CompanyTests
     Public Sub CallsByEmployeeAndByContact()
         Dim wrapper As New SelveDor.Components.dgCallTransactionUserDataGrid With {.FillMethod = "FillByEmployeeID", .FillByEmployeeIDemployeeID = 1}
         Using Ui.Show(wrapper)
-            Assert.Equal("first,third", Shown(wrapper.DataView, "CallNote"))
+            Assert.Equal("first,third", Ui.Shown(wrapper.DataView, "CallNote"))
             wrapper.FillMethod = "FillByCompanyContactID"
             wrapper.FillByCompanyContactIDcompanyContactID = 1
             wrapper.DataGrid.Fill()
-            Assert.Equal("first,second", Shown(wrapper.DataView, "CallNote"))
+            Assert.Equal("first,second", Ui.Shown(wrapper.DataView, "CallNote"))
         End Using
     End Sub
 
@@ -106,16 +101,16 @@ Public Class CompanyTests
     Public Sub CompanyViewParametersSelectCompanies()
         Dim wrapper As New SelveDor.Components.dgCompanyViewUserDataGrid With {.ParameterstrCompanyName = "gam", .ParameterblnInactive = True}
         Using Ui.Show(wrapper)
-            Assert.Equal("Gamma", Shown(wrapper.DataView, "CompanyName"))
+            Assert.Equal("Gamma", Ui.Shown(wrapper.DataView, "CompanyName"))
             wrapper.ParameterstrCompanyName = ""
             wrapper.ParameterblnInactive = False
             wrapper.ParameterintTruckRunNo = 2
             wrapper.DataGrid.Fill()
-            Assert.Equal("Beta", Shown(wrapper.DataView, "CompanyName"))
+            Assert.Equal("Beta", Ui.Shown(wrapper.DataView, "CompanyName"))
             wrapper.ParameterintTruckRunNo = 0
             wrapper.ParameterintDeliveryPriority = 2
             wrapper.DataGrid.Fill()
-            Assert.Equal("Alpha", Shown(wrapper.DataView, "CompanyName"))
+            Assert.Equal("Alpha", Ui.Shown(wrapper.DataView, "CompanyName"))
         End Using
     End Sub
 
@@ -123,16 +118,16 @@ Public Class CompanyTests
     Public Sub CompanyContactViewParametersSelectContacts()
         Dim wrapper As New SelveDor.Components.CompanyContactViewUserDataGrid With {.ParameterstrCompanyName = "ALP"}
         Using Ui.Show(wrapper)
-            Assert.Equal("Ann,Bob", Shown(wrapper.DataView, "CompanyContactFirstName"))
+            Assert.Equal("Ann,Bob", Ui.Shown(wrapper.DataView, "CompanyContactFirstName"))
             wrapper.ParameterstrCompanyName = ""
             wrapper.ParameterstrLastName = "jo"
             wrapper.DataGrid.Fill()
-            Assert.Equal("Bob", Shown(wrapper.DataView, "CompanyContactFirstName"))
+            Assert.Equal("Bob", Ui.Shown(wrapper.DataView, "CompanyContactFirstName"))
             wrapper.ParameterstrLastName = ""
             wrapper.ParameterstrFirstName = "c"
             wrapper.ParameterblnInactive = True
             wrapper.DataGrid.Fill()
-            Assert.Equal("Carl", Shown(wrapper.DataView, "CompanyContactFirstName"))
+            Assert.Equal("Carl", Ui.Shown(wrapper.DataView, "CompanyContactFirstName"))
         End Using
     End Sub
 
@@ -144,7 +139,7 @@ Public Class CompanyTests
             wrapper.ParameterlngCompanyID = 0
             wrapper.ParameterlngProductID = 2
             wrapper.DataGrid.Fill()
-            Assert.Equal("P2", Shown(wrapper.DataView, "ProductPLUCode"))
+            Assert.Equal("P2", Ui.Shown(wrapper.DataView, "ProductPLUCode"))
         End Using
     End Sub
 
@@ -153,7 +148,7 @@ Public Class CompanyTests
         Dim wrapper As New SelveDor.Components.DailyCallUserDataGrid With {.ParameterDailyCall = DayOfWeek.Monday}
         Using Ui.Show(wrapper)
             ' Carl is inactive and Dan's company is.
-            Assert.Equal("Ann", Shown(wrapper.DataView, "CompanyContactFirstName"))
+            Assert.Equal("Ann", Ui.Shown(wrapper.DataView, "CompanyContactFirstName"))
             wrapper.ParameterDailyCall = DayOfWeek.Tuesday
             wrapper.DataGrid.Fill()
             Assert.Equal(0, wrapper.DataView.Count)
@@ -177,11 +172,11 @@ Public Class CompanyTests
         Dim day As New DateTime(2024, 3, 6)
         Dim wrapper As New SelveDor.Components.DailyExtraCallUserDataGrid With {.ParameterdtCallDateTimeStart = day, .ParameterdtCallDateTimeEnd = day}
         Using Ui.Show(wrapper)
-            Assert.Equal("Bob", Shown(wrapper.DataView, "CompanyContactFirstName"))
+            Assert.Equal("Bob", Ui.Shown(wrapper.DataView, "CompanyContactFirstName"))
             wrapper.ParameterdtCallDateTimeStart = New DateTime(2024, 3, 1)
             wrapper.ParameterdtCallDateTimeEnd = DateTime.Today
             wrapper.DataGrid.Fill()
-            Assert.Equal("Ann,Bob", Shown(wrapper.DataView, "CompanyContactFirstName"))
+            Assert.Equal("Ann,Bob", Ui.Shown(wrapper.DataView, "CompanyContactFirstName"))
         End Using
     End Sub
 

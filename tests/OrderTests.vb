@@ -11,42 +11,38 @@ Public Class OrderTests
     Public Sub New()
         Db.Execute("TRUNCATE ""Orders"", ""OrdersDetails"", ""OrderTemplates"", ""OrderTemplatesDetails"", ""Delivery"", ""DeliveryDetails"", ""Company"", ""Employee"", " &
             """Product"", ""ProductType"", ""ProductPackaging"", ""Vehicle"", ""Suburb"", ""State"", ""FreightCompany"", ""OrdersLocation"" CASCADE")
-        Dim state As Integer = Add("INSERT INTO ""State"" (""StateName"") VALUES ('Victoria') RETURNING ""StateID""")
-        Dim suburb As Integer = Add("INSERT INTO ""Suburb"" (""SuburbName"", ""SuburbPostcode"") VALUES ('Richmond', '3121') RETURNING ""SuburbID""")
-        acme = Add("INSERT INTO ""Company"" (""CompanyName"", ""CompanyAddress"", ""SuburbID"", ""StateID"", ""CompanyTruckRunNo"") VALUES ('Acme', '1 Main St', @p0, @p1, 3) RETURNING ""CompanyID""", suburb, state)
-        bolt = Add("INSERT INTO ""Company"" (""CompanyName"", ""CompanyTruckRunNo"") VALUES ('Bolt', 5) RETURNING ""CompanyID""")
-        ann = Add("INSERT INTO ""Employee"" (""EmployeeFirstName"", ""EmployeeLastName"") VALUES ('Ann', 'Smith') RETURNING ""EmployeeID""")
-        dan = Add("INSERT INTO ""Employee"" (""EmployeeFirstName"", ""EmployeeLastName"") VALUES ('Dan', 'Rivers') RETURNING ""EmployeeID""")
-        Dim fruit As Integer = Add("INSERT INTO ""ProductType"" (""ProductType"") VALUES ('Fruit') RETURNING ""ProductTypeID""")
-        apple = Add("INSERT INTO ""Product"" (""ProductPLUCode"", ""ProductDescription"", ""ProductTypeID"") VALUES ('APL', 'Apple', @p0) RETURNING ""ProductID""", fruit)
-        banana = Add("INSERT INTO ""Product"" (""ProductPLUCode"", ""ProductDescription"", ""ProductTypeID"") VALUES ('BAN', 'Banana', @p0) RETURNING ""ProductID""", fruit)
-        Dim freight As Integer = Add("INSERT INTO ""FreightCompany"" (""FreightCompanyDescription"") VALUES ('Fast') RETURNING ""FreightCompanyID""")
-        Dim front As Integer = Add("INSERT INTO ""OrdersLocation"" (""OrdersLocationDescription"") VALUES ('Front') RETURNING ""OrdersLocationID""")
-        Dim back As Integer = Add("INSERT INTO ""OrdersLocation"" (""OrdersLocationDescription"") VALUES ('Back') RETURNING ""OrdersLocationID""")
+        Dim state As Integer = Db.NewId("INSERT INTO ""State"" (""StateName"") VALUES ('Victoria') RETURNING ""StateID""")
+        Dim suburb As Integer = Db.NewId("INSERT INTO ""Suburb"" (""SuburbName"", ""SuburbPostcode"") VALUES ('Richmond', '3121') RETURNING ""SuburbID""")
+        acme = Db.NewId("INSERT INTO ""Company"" (""CompanyName"", ""CompanyAddress"", ""SuburbID"", ""StateID"", ""CompanyTruckRunNo"") VALUES ('Acme', '1 Main St', @p0, @p1, 3) RETURNING ""CompanyID""", suburb, state)
+        bolt = Db.NewId("INSERT INTO ""Company"" (""CompanyName"", ""CompanyTruckRunNo"") VALUES ('Bolt', 5) RETURNING ""CompanyID""")
+        ann = Db.NewId("INSERT INTO ""Employee"" (""EmployeeFirstName"", ""EmployeeLastName"") VALUES ('Ann', 'Smith') RETURNING ""EmployeeID""")
+        dan = Db.NewId("INSERT INTO ""Employee"" (""EmployeeFirstName"", ""EmployeeLastName"") VALUES ('Dan', 'Rivers') RETURNING ""EmployeeID""")
+        Dim fruit As Integer = Db.NewId("INSERT INTO ""ProductType"" (""ProductType"") VALUES ('Fruit') RETURNING ""ProductTypeID""")
+        apple = Db.NewId("INSERT INTO ""Product"" (""ProductPLUCode"", ""ProductDescription"", ""ProductTypeID"") VALUES ('APL', 'Apple', @p0) RETURNING ""ProductID""", fruit)
+        banana = Db.NewId("INSERT INTO ""Product"" (""ProductPLUCode"", ""ProductDescription"", ""ProductTypeID"") VALUES ('BAN', 'Banana', @p0) RETURNING ""ProductID""", fruit)
+        Dim freight As Integer = Db.NewId("INSERT INTO ""FreightCompany"" (""FreightCompanyDescription"") VALUES ('Fast') RETURNING ""FreightCompanyID""")
+        Dim front As Integer = Db.NewId("INSERT INTO ""OrdersLocation"" (""OrdersLocationDescription"") VALUES ('Front') RETURNING ""OrdersLocationID""")
+        Dim back As Integer = Db.NewId("INSERT INTO ""OrdersLocation"" (""OrdersLocationDescription"") VALUES ('Back') RETURNING ""OrdersLocationID""")
         Const NewOrder As String = "INSERT INTO ""Orders"" (""CompanyID"", ""EmployeeID"", ""OrderNo"", ""OrderedDate"", ""OrderCheckoutDate"", ""OrderAccountID"", ""OrderDiscount"", " &
             """FreightCompanyID"", ""OrdersLocationID"", ""OrderPackaged"", ""OrderHalfPackaged"", ""OrderInactive"") VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10, @p11) RETURNING ""OrderID"""
-        order1 = Add(NewOrder, acme, ann, "A100", Day.AddHours(10.5), Day.AddHours(14), "INV1", 1D, freight, front, False, False, False)
-        order2 = Add(NewOrder, bolt, dan, "B200", Day.AddDays(1).AddHours(9), Day.AddDays(1), "INV2", 0D, freight, back, True, False, False)
-        order3 = Add(NewOrder, acme, ann, "A300", Day.AddHours(9), Day.AddHours(15), "INV3", 0D, freight, front, False, True, True)
+        order1 = Db.NewId(NewOrder, acme, ann, "A100", Day.AddHours(10.5), Day.AddHours(14), "INV1", 1D, freight, front, False, False, False)
+        order2 = Db.NewId(NewOrder, bolt, dan, "B200", Day.AddDays(1).AddHours(9), Day.AddDays(1), "INV2", 0D, freight, back, True, False, False)
+        order3 = Db.NewId(NewOrder, acme, ann, "A300", Day.AddHours(9), Day.AddHours(15), "INV3", 0D, freight, front, False, True, True)
         Db.Execute("INSERT INTO ""OrdersDetails"" (""OrderID"", ""ProductID"", ""OrderItemWeightBased"", ""ItemUnitPrice"", ""ItemQuantity"", ""OrderItemWeight"", ""ProductPick"", " &
             """PriceChangeReason"", ""OrderItemNote"") VALUES (@p0, @p3, false, 2.50, 4, 1.5, true, '', 'ripe ones'), (@p0, @p4, true, 3.00, 1, 2.0, false, 'Bruised', NULL), " &
             "(@p1, @p3, false, 2.00, 1, 0.5, false, 'Promo', NULL), (@p2, @p4, true, 1.00, 2, 1.0, false, NULL, NULL)", order1, order2, order3, apple, banana)
-        Dim weekly As Integer = Add("INSERT INTO ""OrderTemplates"" (""OrderTemplateDescription"", ""CompanyID"", ""OrderTemplateActive"") VALUES ('Weekly', @p0, true) RETURNING ""OrderTemplateID""", acme)
-        Dim monthly As Integer = Add("INSERT INTO ""OrderTemplates"" (""OrderTemplateDescription"", ""CompanyID"", ""OrderTemplateActive"") VALUES ('Monthly', @p0, false) RETURNING ""OrderTemplateID""", bolt)
+        Dim weekly As Integer = Db.NewId("INSERT INTO ""OrderTemplates"" (""OrderTemplateDescription"", ""CompanyID"", ""OrderTemplateActive"") VALUES ('Weekly', @p0, true) RETURNING ""OrderTemplateID""", acme)
+        Dim monthly As Integer = Db.NewId("INSERT INTO ""OrderTemplates"" (""OrderTemplateDescription"", ""CompanyID"", ""OrderTemplateActive"") VALUES ('Monthly', @p0, false) RETURNING ""OrderTemplateID""", bolt)
         Db.Execute("INSERT INTO ""OrderTemplatesDetails"" (""OrderTemplateID"", ""ProductID"", ""OrderTemplateQty"") VALUES (@p0, @p2, 5), (@p0, @p3, 1), (@p1, @p3, 2)", weekly, monthly, apple, banana)
-        van = Add("INSERT INTO ""Vehicle"" (""CarPlate"") VALUES ('ABC123') RETURNING ""VehicleID""")
-        truck = Add("INSERT INTO ""Vehicle"" (""CarPlate"") VALUES ('XYZ789') RETURNING ""VehicleID""")
+        van = Db.NewId("INSERT INTO ""Vehicle"" (""CarPlate"") VALUES ('ABC123') RETURNING ""VehicleID""")
+        truck = Db.NewId("INSERT INTO ""Vehicle"" (""CarPlate"") VALUES ('XYZ789') RETURNING ""VehicleID""")
         Const NewDelivery As String = "INSERT INTO ""Delivery"" (""VehicleID"", ""EmployeeID"", ""DeliveryDate"") VALUES (@p0, @p1, @p2) RETURNING ""DeliveryID"""
-        Dim run1 As Integer = Add(NewDelivery, van, dan, Day.AddHours(8))
-        Dim run2 As Integer = Add(NewDelivery, truck, dan, Day.AddDays(1))
-        Dim run3 As Integer = Add(NewDelivery, van, ann, Day.AddDays(1))
+        Dim run1 As Integer = Db.NewId(NewDelivery, van, dan, Day.AddHours(8))
+        Dim run2 As Integer = Db.NewId(NewDelivery, truck, dan, Day.AddDays(1))
+        Dim run3 As Integer = Db.NewId(NewDelivery, van, ann, Day.AddDays(1))
         Db.Execute("INSERT INTO ""DeliveryDetails"" (""DeliveryID"", ""OrderID"", ""DeliveryPriority"", ""DeliveryInstructions"") VALUES " &
             "(@p0, @p3, 1, 'Back door'), (@p0, @p5, 2, NULL), (@p1, @p4, 1, NULL), (@p2, @p4, 1, NULL)", run1, run2, run3, order1, order2, order3)
     End Sub
-
-    Private Shared Function Add(ByVal sql As String, ByVal ParamArray values() As Object) As Integer
-        Return CInt(Db.Execute(sql, values))
-    End Function
 
     ''' <summary>Creates a control of the library by its class name.</summary>
     Private Shared Function Create(ByVal className As String) As Control

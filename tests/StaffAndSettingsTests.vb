@@ -10,16 +10,16 @@ Public Class StaffAndSettingsTests
     Public Sub New()
         Db.Execute("TRUNCATE ""Log"", ""LogType"", ""Employee"", ""EmployeePosition"", ""SecurityLevelDetails"", ""SecurityLevel"", " &
             """Config"", ""Cypher"", ""State"", ""Suburb"", ""Vehicle"" CASCADE")
-        driver = NewId("INSERT INTO ""EmployeePosition"" (""EmployeePosition"") VALUES ('Driver') RETURNING ""EmployeePositionID""")
-        packer = NewId("INSERT INTO ""EmployeePosition"" (""EmployeePosition"") VALUES ('Packer') RETURNING ""EmployeePositionID""")
-        admin = NewId("INSERT INTO ""SecurityLevel"" (""SecurityLevelDescription"", ""SecurityLevelActive"") VALUES ('Admin', true) RETURNING ""SecurityLevelID""")
-        clerk = NewId("INSERT INTO ""SecurityLevel"" (""SecurityLevelDescription"", ""SecurityLevelActive"") VALUES ('Clerk', true) RETURNING ""SecurityLevelID""")
+        driver = Db.NewId("INSERT INTO ""EmployeePosition"" (""EmployeePosition"") VALUES ('Driver') RETURNING ""EmployeePositionID""")
+        packer = Db.NewId("INSERT INTO ""EmployeePosition"" (""EmployeePosition"") VALUES ('Packer') RETURNING ""EmployeePositionID""")
+        admin = Db.NewId("INSERT INTO ""SecurityLevel"" (""SecurityLevelDescription"", ""SecurityLevelActive"") VALUES ('Admin', true) RETURNING ""SecurityLevelID""")
+        clerk = Db.NewId("INSERT INTO ""SecurityLevel"" (""SecurityLevelDescription"", ""SecurityLevelActive"") VALUES ('Clerk', true) RETURNING ""SecurityLevelID""")
         Db.Execute("INSERT INTO ""SecurityLevelDetails"" VALUES (@p0, 'frmOrders', 'all'), (@p0, 'frmProducts', 'none'), (@p1, 'frmOrders', 'read')", admin, clerk)
-        ann = NewId("INSERT INTO ""Employee"" (""EmployeeFirstName"", ""EmployeeLastName"", ""EmployeePositionID"", ""SecurityLevelID"") VALUES ('Ann', 'Smith', @p0, @p1) RETURNING ""EmployeeID""", driver, admin)
-        Dim bob As Integer = NewId("INSERT INTO ""Employee"" (""EmployeeFirstName"", ""EmployeeLastName"", ""EmployeePositionID"", ""SecurityLevelID"") VALUES ('Bob', 'Jones', @p0, @p1) RETURNING ""EmployeeID""", packer, clerk)
-        Dim carl As Integer = NewId("INSERT INTO ""Employee"" (""EmployeeFirstName"", ""EmployeeLastName"", ""EmployeePositionID"", ""SecurityLevelID"") VALUES ('Carl', 'Brown', @p0, @p1) RETURNING ""EmployeeID""", driver, clerk)
-        loginType = NewId("INSERT INTO ""LogType"" (""fldLogTypeDescription"", ""fldLogTypeActive"") VALUES ('Login', true) RETURNING ""fldLogTypeID""")
-        orderType = NewId("INSERT INTO ""LogType"" (""fldLogTypeDescription"", ""fldLogTypeActive"") VALUES ('Order', true) RETURNING ""fldLogTypeID""")
+        ann = Db.NewId("INSERT INTO ""Employee"" (""EmployeeFirstName"", ""EmployeeLastName"", ""EmployeePositionID"", ""SecurityLevelID"") VALUES ('Ann', 'Smith', @p0, @p1) RETURNING ""EmployeeID""", driver, admin)
+        Dim bob As Integer = Db.NewId("INSERT INTO ""Employee"" (""EmployeeFirstName"", ""EmployeeLastName"", ""EmployeePositionID"", ""SecurityLevelID"") VALUES ('Bob', 'Jones', @p0, @p1) RETURNING ""EmployeeID""", packer, clerk)
+        Dim carl As Integer = Db.NewId("INSERT INTO ""Employee"" (""EmployeeFirstName"", ""EmployeeLastName"", ""EmployeePositionID"", ""SecurityLevelID"") VALUES ('Carl', 'Brown', @p0, @p1) RETURNING ""EmployeeID""", driver, clerk)
+        loginType = Db.NewId("INSERT INTO ""LogType"" (""fldLogTypeDescription"", ""fldLogTypeActive"") VALUES ('Login', true) RETURNING ""fldLogTypeID""")
+        orderType = Db.NewId("INSERT INTO ""LogType"" (""fldLogTypeDescription"", ""fldLogTypeActive"") VALUES ('Order', true) RETURNING ""fldLogTypeID""")
         Db.Execute("INSERT INTO ""Log"" (""fldLogDateTime"", ""fldLogTypeID"", ""fldLogDescription"", ""EmployeeID"") VALUES " &
             "('2012-07-21 13:00', @p0, 'Logged in', @p2), ('2012-07-21 15:00', @p1, 'Order 15 printed', @p3), " &
             "('2012-07-22 09:00', @p1, 'Order 16 saved', @p2), ('2012-07-20 23:30', @p0, 'Late login', @p4)", loginType, orderType, ann, bob, carl)
@@ -30,15 +30,6 @@ Public Class StaffAndSettingsTests
             "('Parramatta', '2150', 'NSW'), ('Paddington', '2021', 'NSW'), ('Richmond', '3121', 'VIC')")
         Db.Execute("INSERT INTO ""Vehicle"" (""CarPlate"", ""VehicleModel"", ""VehicleCapacity"") VALUES ('ABC123', 'Van', 1000), ('XYZ789', 'Truck', 5000)")
     End Sub
-
-    Private Shared Function NewId(ByVal sql As String, ByVal ParamArray values() As Object) As Integer
-        Return CInt(Db.Execute(sql, values))
-    End Function
-
-    ''' <summary>One column of the view, its values joined by commas.</summary>
-    Private Shared Function Shown(ByVal view As DataView, ByVal column As String) As String
-        Return String.Join(",", Ui.Column(view, column))
-    End Function
 
     <Theory>
     <InlineData("EmployeeUserDataGrid", "SecurityLevelDescription", "Admin,Clerk,Clerk")>
@@ -58,7 +49,7 @@ Public Class StaffAndSettingsTests
         ' LogViewUserDataGrid starts on the day its designer set, 21 July 2012.
         Dim wrapper As Control = CType(GetType(EmployeeDataGrid).Assembly.CreateInstance("SelveDor.Components." & wrapperName), Control)
         Using Ui.Show(wrapper)
-            Assert.Equal(expected, Shown(CType(CallByName(wrapper, "DataView", CallType.Get), DataView), column))
+            Assert.Equal(expected, Ui.Shown(CType(CallByName(wrapper, "DataView", CallType.Get), DataView), column))
         End Using
     End Sub
 
@@ -69,26 +60,26 @@ Public Class StaffAndSettingsTests
             wrapper.FillMethod = "FillBySecurityLevelID"
             wrapper.FillBySecurityLevelIDsecurityLevelID = clerk
             wrapper.DataGrid.Fill()
-            Assert.Equal("Bob,Carl", Shown(wrapper.DataView, "EmployeeFirstName"))
+            Assert.Equal("Bob,Carl", Ui.Shown(wrapper.DataView, "EmployeeFirstName"))
             wrapper.FillBySecurityLevelIDsecurityLevelID = 0
             wrapper.DataGrid.Fill()
-            Assert.Equal("Ann,Bob,Carl", Shown(wrapper.DataView, "EmployeeFirstName"))
+            Assert.Equal("Ann,Bob,Carl", Ui.Shown(wrapper.DataView, "EmployeeFirstName"))
             wrapper.FillByPage = False
             wrapper.FillBySecurityLevelIDsecurityLevelID = admin
             wrapper.DataGrid.Fill()
-            Assert.Equal("Ann", Shown(wrapper.DataView, "EmployeeFirstName"))
+            Assert.Equal("Ann", Ui.Shown(wrapper.DataView, "EmployeeFirstName"))
             wrapper.FillMethod = "FillByEmployeePositionID"
             wrapper.FillByEmployeePositionIDemployeePositionID = driver
             wrapper.DataGrid.Fill()
-            Assert.Equal("Ann,Carl", Shown(wrapper.DataView, "EmployeeFirstName"))
+            Assert.Equal("Ann,Carl", Ui.Shown(wrapper.DataView, "EmployeeFirstName"))
             ' Pages of one: the second page adds Carl, the third is past the end and adds nothing.
             wrapper.FillByPage = True
             wrapper.PageSize = 1
             wrapper.DataGrid.Fill()
-            Assert.Equal("Ann", Shown(wrapper.DataView, "EmployeeFirstName"))
+            Assert.Equal("Ann", Ui.Shown(wrapper.DataView, "EmployeeFirstName"))
             wrapper.DataGrid.ReFill(1)
             wrapper.DataGrid.ReFill(2)
-            Assert.Equal("Ann,Carl", Shown(wrapper.DataView, "EmployeeFirstName"))
+            Assert.Equal("Ann,Carl", Ui.Shown(wrapper.DataView, "EmployeeFirstName"))
         End Using
     End Sub
 
@@ -99,13 +90,13 @@ Public Class StaffAndSettingsTests
             wrapper.FillMethod = "FillByfldLogTypeID"
             wrapper.FillByfldLogTypeIDfldLogTypeID = orderType
             wrapper.DataGrid.Fill()
-            Assert.Equal("Order 15 printed,Order 16 saved", Shown(wrapper.DataView, "fldLogDescription"))
+            Assert.Equal("Order 15 printed,Order 16 saved", Ui.Shown(wrapper.DataView, "fldLogDescription"))
             wrapper.FillByPage = False
             wrapper.FillMethod = "FillByEmployeeID"
             wrapper.FillByEmployeeIDemployeeID = ann
             wrapper.DataGrid.Fill()
-            Assert.Equal("Logged in,Order 16 saved", Shown(wrapper.DataView, "fldLogDescription"))
-            Assert.Equal("Login,Order", Shown(wrapper.DataView, "fldLogTypeDescription"))
+            Assert.Equal("Logged in,Order 16 saved", Ui.Shown(wrapper.DataView, "fldLogDescription"))
+            Assert.Equal("Login,Order", Ui.Shown(wrapper.DataView, "fldLogTypeDescription"))
         End Using
     End Sub
 
@@ -117,16 +108,16 @@ Public Class StaffAndSettingsTests
             wrapper.ParameterdteStartDate = #7/20/2012 11:59:00 PM#
             wrapper.ParameterdteEndDate = #7/21/2012#
             wrapper.DataGrid.Fill()
-            Assert.Equal("Logged in,Order 15 printed,Late login", Shown(wrapper.DataView, "fldLogDescription"))
+            Assert.Equal("Logged in,Order 15 printed,Late login", Ui.Shown(wrapper.DataView, "fldLogDescription"))
             wrapper.ParameterintType = orderType
             wrapper.DataGrid.Fill()
-            Assert.Equal("Order 15 printed", Shown(wrapper.DataView, "fldLogDescription"))
+            Assert.Equal("Order 15 printed", Ui.Shown(wrapper.DataView, "fldLogDescription"))
             ' The note matches anywhere in the description, whatever its case; an unset end date has no end.
             wrapper.ParameterintType = 0
             wrapper.ParameterstrNote = "DER 1"
             wrapper.ParameterdteEndDate = Nothing
             wrapper.DataGrid.Fill()
-            Assert.Equal("Order 15 printed,Order 16 saved", Shown(wrapper.DataView, "fldLogDescription"))
+            Assert.Equal("Order 15 printed,Order 16 saved", Ui.Shown(wrapper.DataView, "fldLogDescription"))
         End Using
     End Sub
 
@@ -136,7 +127,7 @@ Public Class StaffAndSettingsTests
         Using Ui.Show(wrapper)
             wrapper.ParametertxtSearchSuburb = "pa"
             wrapper.DataGrid.Fill()
-            Assert.Equal("Parramatta,Paddington", Shown(wrapper.DataView, "SuburbName"))
+            Assert.Equal("Parramatta,Paddington", Ui.Shown(wrapper.DataView, "SuburbName"))
             wrapper.ParametertxtSearchSuburb = "dding"
             wrapper.DataGrid.Fill()
             Assert.Equal(0, wrapper.DataView.Count)
@@ -147,10 +138,10 @@ Public Class StaffAndSettingsTests
     Public Sub SecurityLevelShowsTheDetailsOfItsPagedLevels()
         Dim wrapper As New SecurityLevelUserDataGrid With {.PageSize = 1}
         Using Ui.Show(wrapper)
-            Assert.Equal("frmOrders,frmProducts", Shown(wrapper.DataView(0).CreateChildView("SecurityLevelDetails"), "SecurityLevelForm"))
+            Assert.Equal("frmOrders,frmProducts", Ui.Shown(wrapper.DataView(0).CreateChildView("SecurityLevelDetails"), "SecurityLevelForm"))
             Assert.Equal(2, wrapper.DataGrid.DataSet.Tables("SecurityLevelDetails").Rows.Count)
             wrapper.DataGrid.ReFill(1)
-            Assert.Equal("read", Shown(wrapper.DataView(1).CreateChildView("SecurityLevelDetails"), "SecurityLevelFieldsEnabled"))
+            Assert.Equal("read", Ui.Shown(wrapper.DataView(1).CreateChildView("SecurityLevelDetails"), "SecurityLevelFieldsEnabled"))
         End Using
     End Sub
 
@@ -170,9 +161,9 @@ Public Class StaffAndSettingsTests
             added.EndEdit()
             wrapper.DataGrid.DataAdapter.Update(wrapper.DataGrid.DataSet)
             wrapper.DataGrid.Fill()
-            Assert.Equal("Ann,Robert,Carl,Dan", Shown(wrapper.DataView, "EmployeeFirstName"))
-            Assert.Equal("Driver,Driver,Driver,", Shown(wrapper.DataView, "EmployeePosition"))
-            Assert.Equal("Admin,Clerk,Clerk,", Shown(wrapper.DataView, "SecurityLevelDescription"))
+            Assert.Equal("Ann,Robert,Carl,Dan", Ui.Shown(wrapper.DataView, "EmployeeFirstName"))
+            Assert.Equal("Driver,Driver,Driver,", Ui.Shown(wrapper.DataView, "EmployeePosition"))
+            Assert.Equal("Admin,Clerk,Clerk,", Ui.Shown(wrapper.DataView, "SecurityLevelDescription"))
         End Using
         Assert.Equal("Driver,Packer", Db.Execute("SELECT string_agg(""EmployeePosition"", ',' ORDER BY ""EmployeePositionID"") FROM ""EmployeePosition"""))
     End Sub

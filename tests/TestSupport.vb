@@ -20,6 +20,11 @@ Public Module Db
             End Using
         End Using
     End Function
+
+    ''' <summary>Runs an INSERT … RETURNING of a whole-number key and returns the key.</summary>
+    Public Function NewId(ByVal sql As String, ByVal ParamArray values() As Object) As Integer
+        Return CInt(Execute(sql, values))
+    End Function
 End Module
 
 Public Module Ui
@@ -59,5 +64,10 @@ Public Module Ui
     ''' <summary>The values of one column of the view, in the view's order.</summary>
     Public Function Column(ByVal view As DataView, ByVal name As String) As Object()
         Return view.Cast(Of DataRowView).Select(Function(r) r(name)).ToArray()
+    End Function
+
+    ''' <summary>The values of one column of the view, in the view's order, joined by commas.</summary>
+    Public Function Shown(ByVal view As DataView, ByVal name As String) As String
+        Return String.Join(",", Column(view, name))
     End Function
 End Module
