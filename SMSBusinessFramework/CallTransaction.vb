@@ -35,7 +35,7 @@ Public Class CallTransactionDataAdapter
     End Function
 
     Public Function FillByEmployeeID(ByVal dataSet As CallTransactionDataSet, ByVal employeeID As Integer) As Integer
-        Return FillRows(dataSet, "(@p0 = 0 OR ""EmployeeID"" = @p0)", 0, -1, employeeID)
+        Return FillPageByEmployeeID(dataSet, employeeID, 0, -1)
     End Function
 
     Public Function FillPageByEmployeeID(ByVal dataSet As CallTransactionDataSet, ByVal employeeID As Integer, ByVal startRow As Integer, ByVal maxRows As Integer) As Integer
@@ -43,7 +43,7 @@ Public Class CallTransactionDataAdapter
     End Function
 
     Public Function FillByCompanyContactID(ByVal dataSet As CallTransactionDataSet, ByVal companyContactID As Integer) As Integer
-        Return FillRows(dataSet, "(@p0 = 0 OR ""CompanyContactID"" = @p0)", 0, -1, companyContactID)
+        Return FillPageByCompanyContactID(dataSet, companyContactID, 0, -1)
     End Function
 
     Public Function FillPageByCompanyContactID(ByVal dataSet As CallTransactionDataSet, ByVal companyContactID As Integer, ByVal startRow As Integer, ByVal maxRows As Integer) As Integer

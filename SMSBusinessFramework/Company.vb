@@ -42,7 +42,7 @@ Public Class CompanyDataAdapter
     End Function
 
     Public Function FillByGroupID(ByVal dataSet As CompanyDataSet, ByVal groupID As Integer) As Integer
-        Return FillRows(dataSet, "(@p0 = 0 OR ""GroupID"" = @p0)", 0, -1, groupID)
+        Return FillPageByGroupID(dataSet, groupID, 0, -1)
     End Function
 
     Public Function FillPageByGroupID(ByVal dataSet As CompanyDataSet, ByVal groupID As Integer, ByVal startRow As Integer, ByVal maxRows As Integer) As Integer
@@ -50,7 +50,7 @@ Public Class CompanyDataAdapter
     End Function
 
     Public Function FillByCompanyTypeID(ByVal dataSet As CompanyDataSet, ByVal companyTypeID As Short) As Integer
-        Return FillRows(dataSet, "(@p0 = 0 OR ""CompanyTypeID"" = @p0)", 0, -1, companyTypeID)
+        Return FillPageByCompanyTypeID(dataSet, companyTypeID, 0, -1)
     End Function
 
     Public Function FillPageByCompanyTypeID(ByVal dataSet As CompanyDataSet, ByVal companyTypeID As Short, ByVal startRow As Integer, ByVal maxRows As Integer) As Integer
@@ -58,7 +58,7 @@ Public Class CompanyDataAdapter
     End Function
 
     Public Function FillByStateID(ByVal dataSet As CompanyDataSet, ByVal stateID As Integer) As Integer
-        Return FillRows(dataSet, "(@p0 = 0 OR ""StateID"" = @p0)", 0, -1, stateID)
+        Return FillPageByStateID(dataSet, stateID, 0, -1)
     End Function
 
     Public Function FillPageByStateID(ByVal dataSet As CompanyDataSet, ByVal stateID As Integer, ByVal startRow As Integer, ByVal maxRows As Integer) As Integer
@@ -66,7 +66,7 @@ Public Class CompanyDataAdapter
     End Function
 
     Public Function FillBySuburbID(ByVal dataSet As CompanyDataSet, ByVal suburbID As Integer) As Integer
-        Return FillRows(dataSet, "(@p0 = 0 OR ""SuburbID"" = @p0)", 0, -1, suburbID)
+        Return FillPageBySuburbID(dataSet, suburbID, 0, -1)
     End Function
 
     Public Function FillPageBySuburbID(ByVal dataSet As CompanyDataSet, ByVal suburbID As Integer, ByVal startRow As Integer, ByVal maxRows As Integer) As Integer

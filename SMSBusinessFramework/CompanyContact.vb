@@ -38,7 +38,7 @@ Public Class CompanyContactDataAdapter
     End Function
 
     Public Function FillByCompanyID(ByVal dataSet As CompanyContactDataSet, ByVal companyID As Integer) As Integer
-        Return FillRows(dataSet, "(@p0 = 0 OR ""CompanyID"" = @p0)", 0, -1, companyID)
+        Return FillPageByCompanyID(dataSet, companyID, 0, -1)
     End Function
 
     Public Function FillPageByCompanyID(ByVal dataSet As CompanyContactDataSet, ByVal companyID As Integer, ByVal startRow As Integer, ByVal maxRows As Integer) As Integer
