@@ -112,7 +112,7 @@ Public Class FoundationTests
         grid.Fill()
         Assert.Equal("The data adapter has no method for 'FillByName'.", Assert.Single(grid.Messages))
         Dim provider As SMS.IDataAdapterFactory = SMS.DataAdapterFactory.Provider
-        SMS.DataAdapterFactory.Provider = New SMS.SimpleDataAdapterFactory("Host=localhost;Port=1;Database=sms;Username=sms;Password=sms;Pooling=false")
+        SMS.DataAdapterFactory.Provider = New SMS.SimpleDataAdapterFactory(New Npgsql.NpgsqlConnectionStringBuilder(Db.ConnectionString) With {.Port = 1}.ConnectionString)
         Try
             grid.FillMethod = "Fill"
             grid.Fill()
