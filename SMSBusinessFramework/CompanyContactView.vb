@@ -28,8 +28,8 @@ Public Class CompanyContactViewDataAdapter
     Inherits SmsDataAdapter
     Implements ICompanyContactViewDataAdapter
 
-    Private Const Filter As String = "(@p0 = '' OR ""CompanyName"" ILIKE @p0 || '%') AND (@p1 = '' OR ""CompanyContactFirstName"" ILIKE @p1 || '%') AND " &
-        "(@p2 = '' OR ""CompanyContactLastName"" ILIKE @p2 || '%') AND ""CompanyContactInactive"" = @p3"
+    Private Const Filter As String = "(@p0 = '' OR starts_with(lower(""CompanyName""), lower(@p0))) AND (@p1 = '' OR starts_with(lower(""CompanyContactFirstName""), lower(@p1))) AND " &
+        "(@p2 = '' OR starts_with(lower(""CompanyContactLastName""), lower(@p2))) AND ""CompanyContactInactive"" = @p3"
 
     Public Sub New(ByVal connectionString As String)
         MyBase.New(connectionString, "CompanyContact", "CompanyContactView", False)

@@ -29,7 +29,7 @@ Public Class CompanyViewDataAdapter
     Inherits SmsDataAdapter
     Implements ICompanyViewDataAdapter
 
-    Private Const Filter As String = "(@p0 = '' OR ""CompanyName"" ILIKE @p0 || '%') AND (@p1 = 0 OR ""CompanyTruckRunNo"" = @p1) AND " &
+    Private Const Filter As String = "(@p0 = '' OR starts_with(lower(""CompanyName""), lower(@p0))) AND (@p1 = 0 OR ""CompanyTruckRunNo"" = @p1) AND " &
         "(@p2 = 0 OR ""CompanyDeliveryPriority"" = @p2) AND ""CompanyInactive"" = @p3"
 
     Public Sub New(ByVal connectionString As String)

@@ -27,7 +27,7 @@ Public Class CustomerSalesRptViewDataAdapter
     Inherits SmsDataAdapter
     Implements ICustomerSalesRptViewDataAdapter
 
-    Private Const Filter As String = "(@p0 = '' OR ""CompanyName"" ILIKE @p0 || '%') AND ""OrderedDate""::date BETWEEN @p1::date AND @p2::date"
+    Private Const Filter As String = "(@p0 = '' OR starts_with(lower(""CompanyName""), lower(@p0))) AND ""OrderedDate""::date BETWEEN @p1::date AND @p2::date"
 
     Public Sub New(ByVal connectionString As String)
         MyBase.New(connectionString, "Orders", "CustomerSalesRptView", False)

@@ -29,8 +29,8 @@ Public Class DeliveryRptViewDataAdapter
     Inherits SmsDataAdapter
     Implements IDeliveryRptViewDataAdapter
 
-    Private Const Filter As String = "(@p0 = '' OR ""EmployeeFirstName"" ILIKE @p0 || '%') AND (@p1 = '' OR ""EmployeeLastName"" ILIKE @p1 || '%') AND " &
-        "(@p2 = '' OR ""CarPlate"" ILIKE @p2 || '%') AND ""DeliveryDate""::date = @p3::date"
+    Private Const Filter As String = "(@p0 = '' OR starts_with(lower(""EmployeeFirstName""), lower(@p0))) AND (@p1 = '' OR starts_with(lower(""EmployeeLastName""), lower(@p1))) AND " &
+        "(@p2 = '' OR starts_with(lower(""CarPlate""), lower(@p2))) AND ""DeliveryDate""::date = @p3::date"
 
     Public Sub New(ByVal connectionString As String)
         MyBase.New(connectionString, "DeliveryDetails", "DeliveryRptView", False)

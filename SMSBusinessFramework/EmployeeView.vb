@@ -28,8 +28,8 @@ Public Class EmployeeViewDataAdapter
     Inherits SmsDataAdapter
     Implements IEmployeeViewDataAdapter
 
-    Private Const Filter As String = "(@p0 = '' OR ""EmployeeFirstName"" ILIKE @p0 || '%') AND (@p1 = '' OR ""EmployeeLastName"" ILIKE @p1 || '%') AND " &
-        "(@p2 = '' OR ""EmployeePosition"" ILIKE @p2 || '%') AND ""EmployeeInactive"" = @p3 AND ""EmployeeMaster"" = @p4"
+    Private Const Filter As String = "(@p0 = '' OR starts_with(lower(""EmployeeFirstName""), lower(@p0))) AND (@p1 = '' OR starts_with(lower(""EmployeeLastName""), lower(@p1))) AND " &
+        "(@p2 = '' OR starts_with(lower(""EmployeePosition""), lower(@p2))) AND ""EmployeeInactive"" = @p3 AND ""EmployeeMaster"" = @p4"
 
     Public Sub New(ByVal connectionString As String)
         MyBase.New(connectionString, "Employee", "EmployeeView", False)

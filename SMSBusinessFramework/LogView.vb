@@ -29,7 +29,7 @@ Public Class LogViewDataAdapter
     Implements ILogViewDataAdapter
 
     Private Const Filter As String = """fldLogDateTime"" >= @p0::date AND (@p1::date = '0001-01-01' OR ""fldLogDateTime"" < @p1::date + 1) AND " &
-        "(@p2 = 0 OR ""fldLogTypeID"" = @p2) AND (@p3 = '' OR ""fldLogDescription"" ILIKE '%' || @p3 || '%')"
+        "(@p2 = 0 OR ""fldLogTypeID"" = @p2) AND (@p3 = '' OR strpos(lower(""fldLogDescription""), lower(@p3)) > 0)"
 
     Public Sub New(ByVal connectionString As String)
         MyBase.New(connectionString, "Log", "LogView", False)

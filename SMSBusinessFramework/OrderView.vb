@@ -33,11 +33,11 @@ Public Class OrderViewDataAdapter
     Inherits SmsDataAdapter
     Implements IOrderViewDataAdapter
 
-    Private Const Filter As String = "(@p0 = 0 OR ""OrderID"" = @p0) AND (@p1 = '' OR ""OrderNo"" ILIKE @p1 || '%') AND (@p2 = '' OR ""CompanyName"" ILIKE @p2 || '%') AND " &
+    Private Const Filter As String = "(@p0 = 0 OR ""OrderID"" = @p0) AND (@p1 = '' OR starts_with(lower(""OrderNo""), lower(@p1))) AND (@p2 = '' OR starts_with(lower(""CompanyName""), lower(@p2))) AND " &
         """OrderCheckoutDate""::date BETWEEN @p3::date AND @p4::date AND " &
         "(NOT (@p5 OR @p6 OR @p7) OR @p5 AND NOT ""OrderPackaged"" AND NOT ""OrderHalfPackaged"" OR @p6 AND ""OrderHalfPackaged"" OR @p7 AND ""OrderPackaged"") AND " &
         """OrderInactive"" = @p8 AND ""OrderExported"" = @p9 AND ""OrderReady"" = @p10 AND (@p11 = 0 OR ""CompanyTruckRunNo"" = @p11) AND " &
-        "(@p12 = '' OR ""OrderAccountID"" ILIKE @p12 || '%') AND (@p13 = 0 OR ""OrdersLocationID"" = @p13)"
+        "(@p12 = '' OR starts_with(lower(""OrderAccountID""), lower(@p12))) AND (@p13 = 0 OR ""OrdersLocationID"" = @p13)"
 
     Public Sub New(ByVal connectionString As String)
         MyBase.New(connectionString, "Orders", "OrderView", False)

@@ -29,7 +29,7 @@ Public Class PriceChangeReasonRptViewDataAdapter
     Inherits SmsDataAdapter
     Implements IPriceChangeReasonRptViewDataAdapter
 
-    Private Const Filter As String = "(@p0 = '' OR ""CompanyName"" ILIKE @p0 || '%') AND ""OrderedDate""::date BETWEEN @p1::date AND @p2::date"
+    Private Const Filter As String = "(@p0 = '' OR starts_with(lower(""CompanyName""), lower(@p0))) AND ""OrderedDate""::date BETWEEN @p1::date AND @p2::date"
 
     Public Sub New(ByVal connectionString As String)
         MyBase.New(connectionString, "OrdersDetails", "PriceChangeReasonRptView", False)

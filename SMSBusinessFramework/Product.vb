@@ -95,7 +95,7 @@ Public Class ProductDataAdapter
     End Function
 
     Public Function FillPageByCyhperType(ByVal dataSet As ProductDataSet, ByVal cyhperType As String, ByVal startRow As Integer, ByVal maxRows As Integer) As Integer
-        Return FillRows(dataSet, "(@p0 = '' OR ""CyhperType"" ILIKE @p0 || '%')", startRow, maxRows, cyhperType)
+        Return FillRows(dataSet, "(@p0 = '' OR starts_with(lower(""CyhperType""), lower(@p0)))", startRow, maxRows, cyhperType)
     End Function
 
     Public Function FillByCompanyTypeID(ByVal dataSet As ProductDataSet, ByVal companyTypeID As Short) As Integer

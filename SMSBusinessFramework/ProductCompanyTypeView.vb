@@ -27,7 +27,7 @@ Public Class ProductCompanyTypeViewDataAdapter
     Inherits SmsDataAdapter
     Implements IProductCompanyTypeViewDataAdapter
 
-    Private Const Filter As String = "(@p0 = '' OR ""CompanyTypeDesc"" ILIKE @p0 || '%')"
+    Private Const Filter As String = "(@p0 = '' OR starts_with(lower(""CompanyTypeDesc""), lower(@p0)))"
 
     Public Sub New(ByVal connectionString As String)
         MyBase.New(connectionString, "Product", "ProductCompanyTypeView", False)

@@ -31,8 +31,8 @@ Public Class ProductSearchViewDataAdapter
     Inherits SmsDataAdapter
     Implements IProductSearchViewDataAdapter
 
-    Private Const Filter As String = "(@p0 = '' OR ""ProductPLUCode"" ILIKE @p0 || '%') AND (@p1 = 0 OR ""ProductEANBarcode"" = @p1) AND " &
-        "(@p2 = '' OR ""ProductAccountingCode"" ILIKE @p2 || '%')"
+    Private Const Filter As String = "(@p0 = '' OR starts_with(lower(""ProductPLUCode""), lower(@p0))) AND (@p1 = 0 OR ""ProductEANBarcode"" = @p1) AND " &
+        "(@p2 = '' OR starts_with(lower(""ProductAccountingCode""), lower(@p2)))"
 
     Public Sub New(ByVal connectionString As String)
         MyBase.New(connectionString, "Product", "ProductSearchView", False)

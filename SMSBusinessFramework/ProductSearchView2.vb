@@ -28,8 +28,8 @@ Public Class ProductSearchView2DataAdapter
     Inherits SmsDataAdapter
     Implements IProductSearchView2DataAdapter
 
-    Private Const Filter As String = "(@p0 = '' OR ""ProductPLUCode"" ILIKE @p0 || '%') AND (@p1 = '' OR ""ProductDescription"" ILIKE '%' || @p1 || '%') AND " &
-        "(@p2 = 0 OR ""ProductEANBarcode"" = @p2) AND (@p3 = '' OR ""ProductAccountingCode"" ILIKE @p3 || '%') AND ""ProductInactive"" = @p4"
+    Private Const Filter As String = "(@p0 = '' OR starts_with(lower(""ProductPLUCode""), lower(@p0))) AND (@p1 = '' OR strpos(lower(""ProductDescription""), lower(@p1)) > 0) AND " &
+        "(@p2 = 0 OR ""ProductEANBarcode"" = @p2) AND (@p3 = '' OR starts_with(lower(""ProductAccountingCode""), lower(@p3))) AND ""ProductInactive"" = @p4"
 
     Public Sub New(ByVal connectionString As String)
         MyBase.New(connectionString, "Product", "ProductSearchView2", False)

@@ -30,8 +30,8 @@ Public Class ProductViewDataAdapter
     Inherits SmsDataAdapter
     Implements IProductViewDataAdapter
 
-    Private Const Filter As String = "(@p0 = '' OR ""ProductPLUCode"" ILIKE @p0 || '%') AND (@p1 = 0 OR ""ProductEANBarcode"" = @p1) AND " &
-        "(@p2 = '' OR ""ProductDescription"" ILIKE '%' || @p2 || '%') AND (@p3 = '' OR ""ProductAccountingCode"" ILIKE @p3 || '%') AND " &
+    Private Const Filter As String = "(@p0 = '' OR starts_with(lower(""ProductPLUCode""), lower(@p0))) AND (@p1 = 0 OR ""ProductEANBarcode"" = @p1) AND " &
+        "(@p2 = '' OR strpos(lower(""ProductDescription""), lower(@p2)) > 0) AND (@p3 = '' OR starts_with(lower(""ProductAccountingCode""), lower(@p3))) AND " &
         """ProductInactive"" = @p4 AND (@p5 = 0 OR ""ProductTypeID"" = @p5)"
 
     Public Sub New(ByVal connectionString As String)

@@ -30,8 +30,8 @@ Public Class SearchOrderItemsDataAdapter
     Inherits SmsDataAdapter
     Implements ISearchOrderItemsDataAdapter
 
-    Private Const Filter As String = "(@p0 = '' OR ""OrderItemNote"" ILIKE '%' || @p0 || '%' OR ""OrderNote"" ILIKE '%' || @p0 || '%' OR ""OrderInstructions"" ILIKE '%' || @p0 || '%' OR " &
-        """ProductDescription"" ILIKE '%' || @p0 || '%' OR ""CompanyName"" ILIKE '%' || @p0 || '%') AND (@p1 = '' OR ""ProductPLUCode"" ILIKE @p1 || '%') AND " &
+    Private Const Filter As String = "(@p0 = '' OR strpos(lower(""OrderItemNote""), lower(@p0)) > 0 OR strpos(lower(""OrderNote""), lower(@p0)) > 0 OR strpos(lower(""OrderInstructions""), lower(@p0)) > 0 OR " &
+        "strpos(lower(""ProductDescription""), lower(@p0)) > 0 OR strpos(lower(""CompanyName""), lower(@p0)) > 0) AND (@p1 = '' OR starts_with(lower(""ProductPLUCode""), lower(@p1))) AND " &
         """OrderCheckoutDate""::date BETWEEN @p2::date AND @p3::date"
 
     Public Sub New(ByVal connectionString As String)

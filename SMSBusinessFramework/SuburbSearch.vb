@@ -26,7 +26,7 @@ Public Class SuburbSearchDataAdapter
     Inherits SmsDataAdapter
     Implements ISuburbSearchDataAdapter
 
-    Private Const Filter As String = "(@p0 = '' OR ""SuburbName"" ILIKE @p0 || '%')"
+    Private Const Filter As String = "(@p0 = '' OR starts_with(lower(""SuburbName""), lower(@p0)))"
 
     Public Sub New(ByVal connectionString As String)
         MyBase.New(connectionString, "Suburb", "SuburbSearch", False)
