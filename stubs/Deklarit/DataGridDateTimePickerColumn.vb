@@ -6,6 +6,8 @@ Namespace Deklarit.WinHelper
 
         Private ReadOnly myPicker As New DateTimePicker
         Private editing As Boolean
+        Private editValue As DateTime
+        Private editChecked As Boolean
 
         Public Sub New()
             myPicker.Visible = False
@@ -60,9 +62,10 @@ Namespace Deklarit.WinHelper
                 myPicker.Visible = False
                 Dim value As Object = DBNull.Value
                 If Not myPicker.ShowCheckBox OrElse myPicker.Checked Then value = myPicker.Value
-                ' An unchanged value is not written back, so leaving a cell does not mark its row
-                ' as modified.
-                If Not Object.Equals(GetColumnValueAtRow(dataSource, rowNum), value) Then
+                ' Only a date or tick changed since Edit, and unlike the cell's value, is written
+                ' back, so leaving a cell, empty or not, does not mark its row as modified.
+                Dim changed As Boolean = myPicker.Value <> editValue OrElse myPicker.Checked <> editChecked
+                If changed AndAlso Not Object.Equals(GetColumnValueAtRow(dataSource, rowNum), value) Then
                     SetColumnValueAtRow(dataSource, rowNum, value)
                 End If
             End If
@@ -83,6 +86,8 @@ Namespace Deklarit.WinHelper
                 myPicker.Value = CDate(value)
                 myPicker.Checked = True
             End If
+            editValue = myPicker.Value
+            editChecked = myPicker.Checked
             Dim grid As DataGrid = DataGridTableStyle.DataGrid
             If myPicker.Parent IsNot grid Then grid.Controls.Add(myPicker)
             myPicker.Bounds = bounds
@@ -114,6 +119,13 @@ Namespace Deklarit.WinHelper
         Protected Overloads Overrides Sub Paint(ByVal g As Graphics, ByVal bounds As Rectangle, ByVal source As CurrencyManager, ByVal rowNum As Integer, ByVal backBrush As Brush, ByVal foreBrush As Brush, ByVal alignToRight As Boolean)
             Dim value As Object = GetColumnValueAtRow(source, rowNum)
             g.FillRectangle(backBrush, bounds)
+            ' The grid lines at the cell's bottom and right, as Mono's own columns draw them.
+            If DataGridTableStyle IsNot Nothing AndAlso DataGridTableStyle.GridLineStyle = DataGridLineStyle.Solid Then
+                Using pen As New Pen(DataGridTableStyle.GridLineColor)
+                    g.DrawLine(pen, bounds.Left, bounds.Bottom - 1, bounds.Right - 1, bounds.Bottom - 1)
+                    g.DrawLine(pen, bounds.Right - 1, bounds.Top, bounds.Right - 1, bounds.Bottom)
+                End Using
+            End If
             If RedIfInPast AndAlso Not IsDBNull(value) AndAlso CDate(value) < DateTime.Now Then foreBrush = Brushes.Red
             Using format As New StringFormat(StringFormatFlags.NoWrap)
                 Select Case Alignment
@@ -125,7 +137,8 @@ Namespace Deklarit.WinHelper
                 If alignToRight Then format.FormatFlags = format.FormatFlags Or StringFormatFlags.DirectionRightToLeft
                 Dim font As Font = myPicker.Font
                 If DataGridTableStyle IsNot Nothing AndAlso DataGridTableStyle.DataGrid IsNot Nothing Then font = DataGridTableStyle.DataGrid.Font
-                g.DrawString(FormatValue(value), font, foreBrush, New RectangleF(bounds.X, bounds.Y + 2, bounds.Width, bounds.Height - 2), format)
+                ' The text is inset by 2 pixels from the cell's left and top, as in Mono's text columns.
+                g.DrawString(FormatValue(value), font, foreBrush, New RectangleF(bounds.X + 2, bounds.Y + 2, bounds.Width - 2, bounds.Height - 2), format)
             End Using
         End Sub
     End Class
