@@ -118,6 +118,9 @@ Public Class StaffAndSettingsTests
             wrapper.ParameterdteEndDate = Nothing
             wrapper.DataGrid.Fill()
             Assert.Equal("Order 15 printed,Order 16 saved", Ui.Shown(wrapper.DataView, "fldLogDescription"))
+            wrapper.ParameterstrNote = "%"
+            wrapper.DataGrid.Fill()
+            Assert.Equal(0, wrapper.DataView.Count)
         End Using
     End Sub
 
@@ -131,6 +134,24 @@ Public Class StaffAndSettingsTests
             wrapper.ParametertxtSearchSuburb = "dding"
             wrapper.DataGrid.Fill()
             Assert.Equal(0, wrapper.DataView.Count)
+            ' "_" and "%" are matched as typed, not as wildcards.
+            Db.Execute("INSERT INTO ""Suburb"" (""SuburbName"", ""SuburbPostcode"", ""SuburbState"") VALUES ('Pa_Village', '2999', 'NSW')")
+            wrapper.ParametertxtSearchSuburb = "pa_"
+            wrapper.DataGrid.Fill()
+            Assert.Equal("Pa_Village", Ui.Shown(wrapper.DataView, "SuburbName"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LeavingAnEmptyDateCellUnchangedLeavesItsRowUnchanged()
+        Db.Execute("INSERT INTO ""Log"" (""fldLogTypeID"", ""fldLogDescription"") VALUES (@p0, 'Undated')", loginType)
+        Dim wrapper As New LogUserDataGrid
+        Using Ui.Show(wrapper)
+            Dim grid As LogDataGrid = wrapper.DataGrid
+            Dim style As DataGridTableStyle = grid.TableStyles("Log")
+            grid.CurrentCell = New DataGridCell(4, style.GridColumnStyles.IndexOf(style.GridColumnStyles("fldLogDateTime")))
+            grid.CurrentCell = New DataGridCell(0, 0)
+            Assert.Equal(DataRowState.Unchanged, wrapper.DataView(4).Row.RowState)
         End Using
     End Sub
 
