@@ -118,6 +118,7 @@ Public Class StaffAndSettingsTests
             wrapper.ParameterdteEndDate = Nothing
             wrapper.DataGrid.Fill()
             Assert.Equal("Order 15 printed,Order 16 saved", Ui.Shown(wrapper.DataView, "fldLogDescription"))
+            ' "%" is matched as typed, not as a wildcard.
             wrapper.ParameterstrNote = "%"
             wrapper.DataGrid.Fill()
             Assert.Equal(0, wrapper.DataView.Count)
@@ -134,7 +135,7 @@ Public Class StaffAndSettingsTests
             wrapper.ParametertxtSearchSuburb = "dding"
             wrapper.DataGrid.Fill()
             Assert.Equal(0, wrapper.DataView.Count)
-            ' "_" and "%" are matched as typed, not as wildcards.
+            ' "_" is matched as typed, not as a wildcard.
             Db.Execute("INSERT INTO ""Suburb"" (""SuburbName"", ""SuburbPostcode"", ""SuburbState"") VALUES ('Pa_Village', '2999', 'NSW')")
             wrapper.ParametertxtSearchSuburb = "pa_"
             wrapper.DataGrid.Fill()
