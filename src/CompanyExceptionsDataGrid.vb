@@ -75,6 +75,7 @@ Public Class CompanyExceptionsDataGrid
         End Get
         Set(ByVal Value As CompanyExceptionsDataSet)
             dsCompanyExceptionsDataSet1 = Value
+            If Not Value Is Nothing Then dv1.Table = dsCompanyExceptionsDataSet1.ProductException
         End Set
     End Property
 #End Region
