@@ -65,6 +65,9 @@ Public Class CompanyTypeDataGrid
         End Get
         Set(ByVal Value As CompanyTypeDataSet)
             dsCompanyTypeDataSet1 = Value
+            If Not dsCompanyTypeDataSet1 Is Nothing Then
+                dv1.Table = dsCompanyTypeDataSet1.CompanyType
+            End If
         End Set
     End Property
 #End Region
