@@ -78,6 +78,9 @@ Public Class CompanyViewDataGrid
         End Get
         Set(ByVal Value As CompanyViewDataSet)
             dsCompanyViewDataSet1 = Value
+            If Not Value Is Nothing Then
+                dv1.Table = dsCompanyViewDataSet1.Company
+            End If
         End Set
     End Property
 #End Region
