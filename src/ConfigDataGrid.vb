@@ -75,6 +75,7 @@ Public Class ConfigDataGrid
 		End Get
 		Set(ByVal Value As ConfigDataSet)
 			dsConfigDataSet1 = Value
+			If Not Value Is Nothing Then dv1.Table = dsConfigDataSet1.Config
 		End Set
 	End Property
     <Browsable(False), Category("Deklarit Work With ")> _
