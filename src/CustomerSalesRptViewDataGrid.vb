@@ -69,6 +69,7 @@ Public Class CustomerSalesRptViewDataGrid
         End Get
         Set(ByVal Value As CustomerSalesRptViewDataSet)
             dsCustomerSalesRptViewDataSet1 = Value
+            If Not Value Is Nothing Then dv1.Table = Value.Orders
         End Set
     End Property
     <Browsable(False), Category("Deklarit Work With ")> _
