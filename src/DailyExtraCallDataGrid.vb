@@ -67,6 +67,9 @@ Inherits Deklarit.Components.DeklaritDataGrid
 		End Get
 		Set (ByVal Value As DailyExtraCallDataSet)
 			dsDailyExtraCallDataSet1 = Value
+			If Not Value Is Nothing Then
+				dv1.Table = dsDailyExtraCallDataSet1.CompanyContact
+			End If
 		End Set
 	End Property
 	
