@@ -385,6 +385,7 @@ Public Class DeliveryDataGrid
 		.ReadOnly = True, _
 		.Width = 99 _
 		}
+		dataGridTableStyle.GridColumnStyles.Add(column)
 		column = new DataGridTextBoxColumn With { _
 		.Alignment = System.Windows.Forms.HorizontalAlignment.Right, _
 		.HeaderText = "Order ID", _
