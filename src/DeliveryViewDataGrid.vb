@@ -101,6 +101,7 @@ Public Class DeliveryViewDataGrid
         End Get
         Set(ByVal Value As DeliveryViewDataSet)
             dsDeliveryViewDataSet1 = Value
+            If Value IsNot Nothing Then dv1.Table = dsDeliveryViewDataSet1.DeliveryDetails
         End Set
     End Property
     <Category("Deklarit Work With "), Browsable(False)> _
