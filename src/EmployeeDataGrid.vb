@@ -103,6 +103,9 @@ Public Class EmployeeDataGrid
         End Get
         Set(ByVal Value As EmployeeDataSet)
             dsEmployeeDataSet1 = Value
+            If Value IsNot Nothing Then
+                dv1.Table = Value.Employee
+            End If
         End Set
     End Property
     <Category("Deklarit Work With "), Browsable(False)> _
