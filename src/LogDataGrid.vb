@@ -88,6 +88,9 @@ Public Class LogDataGrid : Inherits Deklarit.Components.DeklaritDataGrid
         End Get
         Set(ByVal Value As SMS.LogDataSet)
             dsLogDataSet1 = Value
+            If Not Value Is Nothing Then
+                dv1.Table = Value.Log
+            End If
         End Set
     End Property
 
