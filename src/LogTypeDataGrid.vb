@@ -69,6 +69,7 @@ Public Class LogTypeDataGrid : Inherits Deklarit.Components.DeklaritDataGrid
         End Get
         Set(ByVal Value As SMS.LogTypeDataSet)
             dsLogTypeDataSet1 = Value
+            If Not Value Is Nothing Then dv1.Table = dsLogTypeDataSet1.LogType
         End Set
     End Property
 
