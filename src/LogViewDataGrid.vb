@@ -72,6 +72,7 @@ Public Class LogViewDataGrid : Inherits Deklarit.Components.DeklaritDataGrid
         End Get
         Set(ByVal Value As SMS.LogViewDataSet)
             dsLogViewDataSet1 = Value
+            If Not Value Is Nothing Then dv1.Table = dsLogViewDataSet1.Log
         End Set
     End Property
 
