@@ -78,6 +78,7 @@ Return dsOrderListRptViewDataSet1
 End Get
 Set(ByVal value As SMS.OrderListRptViewDataSet)
 dsOrderListRptViewDataSet1 = value
+If value IsNot Nothing Then dv1.Table = dsOrderListRptViewDataSet1.OrdersDetails
 End Set
 End Property
 
