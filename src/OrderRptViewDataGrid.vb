@@ -76,6 +76,7 @@ Return dsOrderRptViewDataSet1
 End Get
 Set(ByVal value As SMS.OrderRptViewDataSet)
 dsOrderRptViewDataSet1 = value
+If value IsNot Nothing Then dv1.Table = dsOrderRptViewDataSet1.OrdersDetails
 End Set
 End Property
 
