@@ -48,6 +48,9 @@ Public Class OrderTemplateViewDataGrid
 		End Get
 		Set(ByVal value As OrderTemplateViewDataSet)
 			dsOrderTemplateViewDataSet1 = value
+			If value IsNot Nothing Then
+				dv1.Table = value.OrderTemplates
+			End If
 		End Set
 	End Property
 
