@@ -53,6 +53,7 @@ Public Class OrderTemplatesDataGrid
 		End Get
 		Set(ByVal value As OrderTemplatesDataSet)
 			dsOrderTemplatesDataSet1 = value
+			If value IsNot Nothing Then dv1.Table = dsOrderTemplatesDataSet1.OrderTemplates
 		End Set
 	End Property
 
@@ -302,6 +303,7 @@ Public Class OrderTemplatesDataGrid
 		MyDataGridColumn.MappingName = "OrderTemplateID"
 		MyDataGridColumn.ReadOnly = True
 		MyDataGridColumn.Width = 45
+		TableStyleOrderTemplatesDetails.GridColumnStyles.Add(MyDataGridColumn)
 
 		'ProductID
 		MyDataGridColumn = New DataGridTextBoxColumn()
