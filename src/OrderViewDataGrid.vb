@@ -47,6 +47,7 @@ Public Class OrderViewDataGrid
         End Get
         Set(ByVal Value As OrderViewDataSet)
             dsOrderViewDataSet1 = Value
+            If Not Value Is Nothing Then dv1.Table = dsOrderViewDataSet1.Orders
         End Set
     End Property
 
