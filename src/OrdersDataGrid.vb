@@ -431,6 +431,7 @@ Public Class OrdersDataGrid
    tbcOrderID.MappingName = "OrderID"
    tbcOrderID.ReadOnly = true
    tbcOrderID.Width = 72
+   ts2.GridColumnStyles.Add(tbcOrderID)
 
    Dim tbcProductID As DataGridColumnStyle = new DataGridTextBoxColumn()
    tbcProductID.Alignment = HorizontalAlignment.Right
