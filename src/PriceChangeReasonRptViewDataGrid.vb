@@ -65,10 +65,12 @@ Public Class PriceChangeReasonRptViewDataGrid
             End Get
             Set(ByVal Value As SMS.PriceChangeReasonRptViewDataSet)
 
-                  ' Setting this does not rebind dv1 or the grid's DataSource. They stay on
-                  ' the table of the dataset made in the constructor, while Fill and ReFill
-                  ' write into the dataset set here.
+                  ' Setting this rebinds dv1, and so the grid, to the OrdersDetails table of
+                  ' the dataset set here, which Fill and ReFill write into.
                   Me.dsPriceChangeReasonRptViewDataSet1 = Value
+                  If Not Value Is Nothing Then
+                        dv1.Table = Value.OrdersDetails
+                  End If
 
             End Set
       End Property
