@@ -48,6 +48,7 @@ Partial Public Class ProductAreaDataGrid
         End Get
         Set(ByVal Value As SMS.ProductAreaDataSet)
             dsProductAreaDataSet1 = Value
+            If Not Value Is Nothing Then dv1.Table = dsProductAreaDataSet1.ProductArea
         End Set
     End Property
 
