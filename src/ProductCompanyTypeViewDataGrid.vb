@@ -53,6 +53,7 @@ Partial Public Class ProductCompanyTypeViewDataGrid
     End Get
     Set(ByVal Value As SMS.ProductCompanyTypeViewDataSet)
       dsProductCompanyTypeViewDataSet1 = Value
+      If Not Value Is Nothing Then dv1.Table = dsProductCompanyTypeViewDataSet1.Product
     End Set
   End Property
 
