@@ -57,9 +57,12 @@ Public Class ProductGroupDataGrid
             DataSet = dsProductGroupDataSet1
         End Get
         Set(ByVal Value As ProductGroupDataSet)
-            ' Only the field changes here. Fill and ReFill use the new data set, while dv1
-            ' keeps the table assigned in the constructor.
+            ' Fill and ReFill use the new data set, and dv1 is pointed at its table so the
+            ' grid shows the rows loaded into it.
             dsProductGroupDataSet1 = Value
+            If Not Value Is Nothing Then
+                dv1.Table = dsProductGroupDataSet1.ProductGroup
+            End If
         End Set
     End Property
 
