@@ -58,6 +58,9 @@ Public Class ProductSearchViewDataGrid
         End Get
         Set(ByVal Value As SMS.ProductSearchViewDataSet)
             dsProductSearchViewDataSet1 = Value
+            If Not Value Is Nothing Then
+                dv1.Table = dsProductSearchViewDataSet1.Product
+            End If
         End Set
     End Property
     <System.ComponentModel.Category("Deklarit Work With ")> _
