@@ -62,6 +62,9 @@ Public Class ProductTypeDataGrid
         End Get
         Set(ByVal value As ProductTypeDataSet)
             dsProductTypeDataSet1 = value
+            If value IsNot Nothing Then
+                dv1.Table = value.ProductType
+            End If
         End Set
     End Property
 
