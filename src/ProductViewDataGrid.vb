@@ -70,6 +70,9 @@ Public Class ProductViewDataGrid
         End Get
         Set(ByVal value As ProductViewDataSet)
             dsProductViewDataSet1 = value
+            If dsProductViewDataSet1 IsNot Nothing Then
+                dv1.Table = dsProductViewDataSet1.Product
+            End If
         End Set
     End Property
 
