@@ -358,6 +358,7 @@ Public Class SecurityLevelDataGrid
 				.ReadOnly = True
 				.Width = 153
 			End With
+			dgTableStyle.GridColumnStyles.Add(column)
 
 
 			column = New DataGridTextBoxColumn()
