@@ -39,6 +39,9 @@ Public Class SpecialsDataGrid
         End Get
         Set(ByVal Value As SMS.SpecialsDataSet)
             Me.dsSpecialsDataSet1 = Value
+            If Not Value Is Nothing Then
+                dv1.Table = Me.dsSpecialsDataSet1.Specials
+            End If
         End Set
     End Property
 
