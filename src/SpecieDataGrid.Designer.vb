@@ -39,6 +39,9 @@ Public Class SpecieDataGrid
         End Get
         Set(ByVal Value As SMS.SpecieDataSet)
             Me.dsSpecieDataSet1 = Value
+            If Not Value Is Nothing Then
+                dv1.Table = Me.dsSpecieDataSet1.Specie
+            End If
         End Set
     End Property
 
