@@ -38,6 +38,7 @@ Public Class StateDataGrid
         End Get
         Set(ByVal Value As SMS.StateDataSet)
             Me.dsStateDataSet1 = Value
+            If Not Value Is Nothing Then Me.dv1.Table = Me.dsStateDataSet1.State
         End Set
     End Property
 
