@@ -70,6 +70,9 @@ Public Class SuburbDataGrid
         End Get
         Set(ByVal Value As SMS.SuburbDataSet)
             dsSuburbDataSet1 = Value
+            If Not dsSuburbDataSet1 Is Nothing Then
+                dv1.Table = dsSuburbDataSet1.Suburb
+            End If
         End Set
     End Property
 
