@@ -65,6 +65,9 @@ Public Class SuburbSearchDataGrid
         End Get
         Set(ByVal Value As SMS.SuburbSearchDataSet)
             dsSuburbSearchDataSet1 = Value
+            If Not dsSuburbSearchDataSet1 Is Nothing Then
+                dv1.Table = dsSuburbSearchDataSet1.Suburb
+            End If
         End Set
     End Property
 
