@@ -59,6 +59,9 @@ Inherits DeklaritDataGrid
 		End Get
 		Set (Value As SMS.VehicleDataSet) 
 			Me.dsVehicleDataSet1 = Value 
+			If Not Value Is Nothing Then
+				dv1.Table = Value.Vehicle
+			End If
 		End Set
     End Property
 
