@@ -70,6 +70,7 @@ Public Class CallTransactionDataGrid
 		End Get
 		Set(ByVal Value As SMS.CallTransactionDataSet)
 			Me.dsCallTransactionDataSet1 = Value
+			If Not Value Is Nothing Then Me.dv1.Table = Me.dsCallTransactionDataSet1.CallTransaction
 		End Set
 	End Property
 

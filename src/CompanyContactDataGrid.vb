@@ -69,6 +69,7 @@ Public Class CompanyContactDataGrid
 		End Get
 		Set(ByVal Value As SMS.CompanyContactDataSet)
 			Me.dsCompanyContactDataSet1 = Value
+			If Not Value Is Nothing Then Me.dv1.Table = Me.dsCompanyContactDataSet1.CompanyContact
 		End Set
 	End Property
 

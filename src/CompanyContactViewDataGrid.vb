@@ -59,6 +59,7 @@ Public Class CompanyContactViewDataGrid
 		End Get
 		Set(ByVal Value As SMS.CompanyContactViewDataSet)
 			Me.dsCompanyContactViewDataSet1 = Value
+			If Not Value Is Nothing Then Me.dv1.Table = Me.dsCompanyContactViewDataSet1.CompanyContact
 		End Set
 	End Property
 

@@ -72,6 +72,7 @@ Public Class CompanyDataGrid
 		End Get
 		Set(ByVal Value As SMS.CompanyDataSet)
 			Me.dsCompanyDataSet1 = Value
+			If Not Value Is Nothing Then Me.dv1.Table = Me.dsCompanyDataSet1.Company
 		End Set
 	End Property
 

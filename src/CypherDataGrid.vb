@@ -73,6 +73,7 @@ Public Class CypherDataGrid
 		End Get
 		Set(ByVal Value As CypherDataSet)
 			dsCypherDataSet1 = Value
+			If Not Value Is Nothing Then dv1.Table = dsCypherDataSet1.Cypher
 		End Set
 	End Property
     <Browsable(False), Category("Deklarit Work With ")> _

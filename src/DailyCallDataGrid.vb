@@ -61,6 +61,7 @@ Inherits Deklarit.Components.DeklaritDataGrid
 		End Get
 		Set (ByVal Value As DailyCallDataSet)
 			dsDailyCallDataSet1 = Value
+			If Not Value Is Nothing Then dv1.Table = dsDailyCallDataSet1.CompanyContact
 		End Set
 	End Property
 	

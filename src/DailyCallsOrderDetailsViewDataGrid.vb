@@ -66,6 +66,7 @@ Inherits Deklarit.Components.DeklaritDataGrid
 		End Get
 		Set (ByVal Value As DailyCallsOrderDetailsViewDataSet)
 			dsDailyCallsOrderDetailsViewDataSet1 = Value
+			If Not Value Is Nothing Then dv1.Table = dsDailyCallsOrderDetailsViewDataSet1.OrdersDetails
 		End Set
 	End Property
 	

@@ -38,6 +38,7 @@ Public Class EmployeePositionDataGrid
 		End Get
 		Set(ByVal Value As SMS.EmployeePositionDataSet)
 			dsEmployeePositionDataSet1 = Value
+			If Not Value Is Nothing Then dv1.Table = dsEmployeePositionDataSet1.EmployeePosition
 		End Set
 	End Property
 
@@ -288,6 +289,7 @@ Public Class EmployeeViewDataGrid
 		End Get
 		Set(ByVal Value As SMS.EmployeeViewDataSet)
 			dsEmployeeViewDataSet1 = Value
+			If Not Value Is Nothing Then dv1.Table = dsEmployeeViewDataSet1.Employee
 		End Set
 	End Property
 
@@ -600,6 +602,7 @@ Public Class GroupDataGrid
 		End Get
 		Set(ByVal Value As SMS.GroupDataSet)
 			dsGroupDataSet1 = Value
+			If Not Value Is Nothing Then dv1.Table = dsGroupDataSet1.Group
 		End Set
 	End Property
 

@@ -58,6 +58,7 @@ Public Class DeliveryDataGrid
 		End Get
 		Set(ByVal Value As SMS.DeliveryDataSet)
 			dsDeliveryDataSet1 = Value
+			If Not Value Is Nothing Then dv1.Table = dsDeliveryDataSet1.Delivery
 		End Set
 	End Property
 

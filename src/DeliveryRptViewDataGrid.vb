@@ -52,6 +52,7 @@ Public Class DeliveryRptViewDataGrid
 		End Get
 		Set(ByVal Value As SMS.DeliveryRptViewDataSet)
 			dsDeliveryRptViewDataSet1 = Value
+			If Not Value Is Nothing Then dv1.Table = dsDeliveryRptViewDataSet1.DeliveryDetails
 		End Set
 	End Property
 

@@ -73,6 +73,7 @@ Public Class OrdersDataGrid
    End Get  
    Set(ByVal Value As SMS.OrdersDataSet) 
      dsOrdersDataSet1 = Value
+     If Not Value Is Nothing Then dv1.Table = dsOrdersDataSet1.Orders
    End Set  
  End Property
 

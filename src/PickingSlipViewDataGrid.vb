@@ -63,10 +63,10 @@ Public Class PickingSlipViewDataGrid
             End Get
             Set(ByVal Value As SMS.PickingSlipViewDataSet)
 
-                  ' Setting this does not rebind dv1 or the grid's DataSource. Those stay on
-                  ' the OrdersDetails table of the dataset made in the constructor, while
-                  ' Fill and ReFill write into the dataset set here.
+                  ' Setting this rebinds dv1, and so the grid, to the OrdersDetails table of
+                  ' the dataset set here, which Fill and ReFill write into.
                   Me.dsPickingSlipViewDataSet1 = Value
+                  If Not Value Is Nothing Then dv1.Table = Me.dsPickingSlipViewDataSet1.OrdersDetails
 
             End Set
       End Property

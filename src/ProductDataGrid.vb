@@ -59,12 +59,12 @@ Public Class ProductDataGrid
     <Category("Deklarit Work With "), Browsable(False)> _
     Public Overridable Property DataSet() As ProductDataSet
         Get
-            ' Assigning a new data set here does not rebind dv1 or the grid, which stay on the
-            ' table set in the constructor.
+            ' Assigning a new data set rebinds dv1, and so the grid, to its Product table.
             Return dsProductDataSet1
         End Get
         Set(ByVal Value As ProductDataSet)
             dsProductDataSet1 = Value
+            If Not Value Is Nothing Then dv1.Table = dsProductDataSet1.Product
         End Set
     End Property
     <Category("Deklarit Work With "), Browsable(False)> _

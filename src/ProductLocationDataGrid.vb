@@ -57,9 +57,10 @@ Public Class ProductLocationDataGrid
             DataSet = dsProductLocationDataSet1
         End Get
         Set(ByVal Value As ProductLocationDataSet)
-            ' Only the field is replaced. Fill and ReFill use the new data set, but dv1 still
-            ' shows the table set in the constructor.
+            ' Fill and ReFill use the new data set, and dv1 is pointed at its table so the
+            ' grid shows the rows loaded into it.
             dsProductLocationDataSet1 = Value
+            If Not Value Is Nothing Then dv1.Table = dsProductLocationDataSet1.ProductLocation
         End Set
     End Property
 

@@ -58,9 +58,10 @@ Public Class ProductPackagingDataGrid
             DataSet = dsProductPackagingDataSet1
         End Get
         Set(ByVal Value As ProductPackagingDataSet)
-            ' Only the field changes. Fill and ReFill then use the new data set while dv1
-            ' keeps the table from the constructor.
+            ' Fill and ReFill use the new data set, and dv1 is pointed at its table so the
+            ' grid shows the rows loaded into it.
             dsProductPackagingDataSet1 = Value
+            If Not Value Is Nothing Then dv1.Table = dsProductPackagingDataSet1.ProductPackaging
         End Set
     End Property
 

@@ -57,6 +57,7 @@ Public Class ProductSearchView2DataGrid
         End Get
         Set(ByVal Value As SMS.ProductSearchView2DataSet)
             dsProductSearchView2DataSet1 = Value
+            If Not Value Is Nothing Then dv1.Table = dsProductSearchView2DataSet1.Product
         End Set
     End Property
     <System.ComponentModel.Category("Deklarit Work With ")> _

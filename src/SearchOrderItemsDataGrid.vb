@@ -77,6 +77,7 @@ Public Class SearchOrderItemsDataGrid
 
 		Set(ByVal Value As SearchOrderItemsDataSet)
 			dsSearchOrderItemsDataSet1 = Value
+			If Not Value Is Nothing Then dv1.Table = dsSearchOrderItemsDataSet1.OrdersDetails
 		End Set
 	End Property
 

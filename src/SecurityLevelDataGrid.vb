@@ -67,6 +67,7 @@ Public Class SecurityLevelDataGrid
 
 		Set(ByVal Value As SecurityLevelDataSet)
 			dsSecurityLevelDataSet1 = Value
+			If Not Value Is Nothing Then dv1.Table = dsSecurityLevelDataSet1.SecurityLevel
 		End Set
 	End Property
 
