@@ -849,6 +849,7 @@ Public Class ProductDataGrid
         myGridColumnStyle.MappingName = "ProductID"
         myGridColumnStyle.ReadOnly = True
         myGridColumnStyle.Width = 90
+        myGridTableStyle.GridColumnStyles.Add(myGridColumnStyle)
 
         myGridColumnStyle = New DataGridTextBoxColumn
         myGridColumnStyle.Alignment = HorizontalAlignment.Right

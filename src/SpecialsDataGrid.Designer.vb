@@ -283,6 +283,7 @@ Public Class SpecialsDataGrid
         columnStyle.MappingName = "SpecialID"
         columnStyle.ReadOnly = True
         columnStyle.Width = 45
+        tableStyle.GridColumnStyles.Add(columnStyle)
 
 
         columnStyle = New System.Windows.Forms.DataGridTextBoxColumn
@@ -336,6 +337,7 @@ Public Class SpecialsDataGrid
         columnStyle.MappingName = "SpecialID"
         columnStyle.ReadOnly = True
         columnStyle.Width = 45
+        tableStyle.GridColumnStyles.Add(columnStyle)
 
 
         columnStyle = New System.Windows.Forms.DataGridTextBoxColumn
