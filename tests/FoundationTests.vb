@@ -57,6 +57,11 @@ Public Class FoundationTests
         Using Ui.Show(grid)
             ' The three rows and the row for a new one.
             Assert.Equal(4, grid.VisibleRowCount)
+            ' A data set assigned later is the one shown: its Fill brings the added group too.
+            Db.Execute("INSERT INTO ""Group"" (""GroupName"") VALUES ('Import')")
+            grid.DataSet = New SMS.GroupDataSet
+            grid.Fill()
+            Assert.Equal(4, grid.DataView.Count)
         End Using
     End Sub
 

@@ -131,6 +131,7 @@ Public Class OrderTests
         Using Ui.Show(grid)
             Assert.Equal(New Object() {Day.AddHours(8)}, Ui.Column(grid.DataView, "DeliveryDate"))
             Assert.Equal(New Object() {order1, order3}, Values(grid.DataSet.DeliveryDetails, "OrderID"))
+            Assert.Equal("DeliveryID", grid.TableStyles("DeliveryDetails").GridColumnStyles(0).MappingName)
             grid.ReFill(1)
             Assert.Equal(New Object() {dan, ann}, Ui.Column(grid.DataView, "EmployeeID"))
             Assert.Equal(3, grid.DataSet.DeliveryDetails.Rows.Count)
