@@ -279,8 +279,6 @@ Public Class PickingSlipViewDataGrid
             'stopping the infinite loop that this would cause.
 
             If (TypeOf sender Is System.Windows.Forms.VScrollBar) Then
-                  ' The exact-type test above uses Equals on the Type, so a scroll bar of a
-                  ' class derived from VScrollBar is ignored by this handler.
                   Dim scrollBar1 As System.Windows.Forms.ScrollBar = CType(sender, System.Windows.Forms.ScrollBar)
 
                   'remember the value of the scrollbar

@@ -255,8 +255,6 @@ Public Class PriceChangeReasonRptViewDataGrid
             'stopping the infinite loop that this would cause.
 
             If (TypeOf sender Is System.Windows.Forms.VScrollBar) Then
-                  ' The exact-type test above ignores scroll bars of classes derived from
-                  ' VScrollBar.
                   Dim scrollBar1 As System.Windows.Forms.ScrollBar = CType(sender, System.Windows.Forms.ScrollBar)
 
                   'remember the value of the scrollbar
