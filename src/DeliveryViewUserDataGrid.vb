@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 Imports DeklaritCode
 Imports DeklaritCode.WorkWith
-Imports Deklarit.Win.Helper
+Imports Deklarit.WinHelper
 
 Public Class DeliveryViewUserDataGrid
 #Region "Constructors"

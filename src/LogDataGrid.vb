@@ -9,7 +9,7 @@ Imports System.Reflection
 Imports System.Windows.Forms
 
 Imports Deklarit
-Imports Deklarit.Win.Helper
+Imports Deklarit.WinHelper
 
 
 '''<summary>

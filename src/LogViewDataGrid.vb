@@ -8,7 +8,7 @@ Imports System.CodeDom
 Imports System.Windows.Forms
 
 Imports Deklarit
-Imports Deklarit.Win.Helper
+Imports Deklarit.WinHelper
 
 
 '''<summary>
