@@ -332,91 +332,91 @@ Public Class LogDataGrid : Inherits Deklarit.Components.DeklaritDataGrid
         dataGrid1TableStyle.MappingName = "Log"
 
 
-        Dim AmetersTextBoxColumns As DataGridColumnStyle = Nothing
+        Dim columnStyle As DataGridColumnStyle = Nothing
 
-        AmetersTextBoxColumns = New DataGridTextBoxColumn()
-        CType(AmetersTextBoxColumns, DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right
-        AmetersTextBoxColumns.HeaderText = "Log ID"
+        columnStyle = New DataGridTextBoxColumn()
+        CType(columnStyle, DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right
+        columnStyle.HeaderText = "Log ID"
 
         ' Each MappingName must match a column of the Log table. A column style whose name
         ' matches no column is not displayed.
-        AmetersTextBoxColumns.MappingName = "fldLogID"
-        AmetersTextBoxColumns.ReadOnly = False
+        columnStyle.MappingName = "fldLogID"
+        columnStyle.ReadOnly = False
 
-        AmetersTextBoxColumns.Width = 108
-        dataGrid1TableStyle.GridColumnStyles.Add(AmetersTextBoxColumns)
+        columnStyle.Width = 108
+        dataGrid1TableStyle.GridColumnStyles.Add(columnStyle)
 
-        AmetersTextBoxColumns = New Deklarit.WinHelper.DataGridDateTimePickerColumn()
+        columnStyle = New Deklarit.WinHelper.DataGridDateTimePickerColumn()
         ' Shows the day without a leading zero, a two-digit month, a four-digit year, and
         ' 12-hour time with an AM/PM marker.
-        CType(AmetersTextBoxColumns, Deklarit.WinHelper.DataGridDateTimePickerColumn).Picker.CustomFormat = "d/MM/yyyy h:mm tt"
-        CType(AmetersTextBoxColumns, Deklarit.WinHelper.DataGridDateTimePickerColumn).Picker.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        CType(columnStyle, Deklarit.WinHelper.DataGridDateTimePickerColumn).Picker.CustomFormat = "d/MM/yyyy h:mm tt"
+        CType(columnStyle, Deklarit.WinHelper.DataGridDateTimePickerColumn).Picker.Format = System.Windows.Forms.DateTimePickerFormat.Custom
 
-        AmetersTextBoxColumns.HeaderText = "Log Date Time"
+        columnStyle.HeaderText = "Log Date Time"
 
-        AmetersTextBoxColumns.MappingName = "fldLogDateTime"
-        AmetersTextBoxColumns.ReadOnly = False
+        columnStyle.MappingName = "fldLogDateTime"
+        columnStyle.ReadOnly = False
 
-        AmetersTextBoxColumns.Width = 153
-        dataGrid1TableStyle.GridColumnStyles.Add(AmetersTextBoxColumns)
+        columnStyle.Width = 153
+        dataGrid1TableStyle.GridColumnStyles.Add(columnStyle)
 
-        AmetersTextBoxColumns = New DataGridTextBoxColumn()
-        CType(AmetersTextBoxColumns, DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right
-        AmetersTextBoxColumns.HeaderText = "Log Type ID"
+        columnStyle = New DataGridTextBoxColumn()
+        CType(columnStyle, DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right
+        columnStyle.HeaderText = "Log Type ID"
 
-        AmetersTextBoxColumns.MappingName = "fldLogTypeID"
-        AmetersTextBoxColumns.ReadOnly = False
+        columnStyle.MappingName = "fldLogTypeID"
+        columnStyle.ReadOnly = False
 
-        AmetersTextBoxColumns.Width = 99
-        dataGrid1TableStyle.GridColumnStyles.Add(AmetersTextBoxColumns)
+        columnStyle.Width = 99
+        dataGrid1TableStyle.GridColumnStyles.Add(columnStyle)
 
-        AmetersTextBoxColumns = New DataGridTextBoxColumn()
-        AmetersTextBoxColumns.HeaderText = "Log Type Description"
+        columnStyle = New DataGridTextBoxColumn()
+        columnStyle.HeaderText = "Log Type Description"
 
-        AmetersTextBoxColumns.MappingName = "fldLogTypeDescription"
+        columnStyle.MappingName = "fldLogTypeDescription"
         ' Description and employee name columns are display-only. Only the ID, date and log
         ' description columns accept edits.
-        AmetersTextBoxColumns.ReadOnly = True
+        columnStyle.ReadOnly = True
 
-        AmetersTextBoxColumns.Width = 450
-        dataGrid1TableStyle.GridColumnStyles.Add(AmetersTextBoxColumns)
+        columnStyle.Width = 450
+        dataGrid1TableStyle.GridColumnStyles.Add(columnStyle)
 
-        AmetersTextBoxColumns = New DataGridTextBoxColumn()
-        AmetersTextBoxColumns.HeaderText = "Log Description"
+        columnStyle = New DataGridTextBoxColumn()
+        columnStyle.HeaderText = "Log Description"
 
-        AmetersTextBoxColumns.MappingName = "fldLogDescription"
-        AmetersTextBoxColumns.ReadOnly = False
+        columnStyle.MappingName = "fldLogDescription"
+        columnStyle.ReadOnly = False
 
-        AmetersTextBoxColumns.Width = 450
-        dataGrid1TableStyle.GridColumnStyles.Add(AmetersTextBoxColumns)
+        columnStyle.Width = 450
+        dataGrid1TableStyle.GridColumnStyles.Add(columnStyle)
 
-        AmetersTextBoxColumns = New DataGridTextBoxColumn()
-        CType(AmetersTextBoxColumns, DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right
-        AmetersTextBoxColumns.HeaderText = "Employee ID"
+        columnStyle = New DataGridTextBoxColumn()
+        CType(columnStyle, DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right
+        columnStyle.HeaderText = "Employee ID"
 
-        AmetersTextBoxColumns.MappingName = "EmployeeID"
-        AmetersTextBoxColumns.ReadOnly = False
+        columnStyle.MappingName = "EmployeeID"
+        columnStyle.ReadOnly = False
 
-        AmetersTextBoxColumns.Width = 99
-        dataGrid1TableStyle.GridColumnStyles.Add(AmetersTextBoxColumns)
+        columnStyle.Width = 99
+        dataGrid1TableStyle.GridColumnStyles.Add(columnStyle)
 
-        AmetersTextBoxColumns = New DataGridTextBoxColumn()
-        AmetersTextBoxColumns.HeaderText = "Employee First Name"
+        columnStyle = New DataGridTextBoxColumn()
+        columnStyle.HeaderText = "Employee First Name"
 
-        AmetersTextBoxColumns.MappingName = "EmployeeFirstName"
-        AmetersTextBoxColumns.ReadOnly = True
+        columnStyle.MappingName = "EmployeeFirstName"
+        columnStyle.ReadOnly = True
 
-        AmetersTextBoxColumns.Width = 450
-        dataGrid1TableStyle.GridColumnStyles.Add(AmetersTextBoxColumns)
+        columnStyle.Width = 450
+        dataGrid1TableStyle.GridColumnStyles.Add(columnStyle)
 
-        AmetersTextBoxColumns = New DataGridTextBoxColumn()
-        AmetersTextBoxColumns.HeaderText = "Employee Last Name"
+        columnStyle = New DataGridTextBoxColumn()
+        columnStyle.HeaderText = "Employee Last Name"
 
-        AmetersTextBoxColumns.MappingName = "EmployeeLastName"
-        AmetersTextBoxColumns.ReadOnly = True
+        columnStyle.MappingName = "EmployeeLastName"
+        columnStyle.ReadOnly = True
 
-        AmetersTextBoxColumns.Width = 450
-        dataGrid1TableStyle.GridColumnStyles.Add(AmetersTextBoxColumns)
+        columnStyle.Width = 450
+        dataGrid1TableStyle.GridColumnStyles.Add(columnStyle)
 
 
         ' Grid appearance is copied once, when the style is built, and the table style's own

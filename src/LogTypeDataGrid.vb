@@ -284,27 +284,27 @@ Public Class LogTypeDataGrid : Inherits Deklarit.Components.DeklaritDataGrid
         dataGrid1TableStyle.MappingName = "LogType"
 
 
-        Dim AmetersTextBoxColumns As DataGridColumnStyle = Nothing
+        Dim columnStyle As DataGridColumnStyle = Nothing
 
-        AmetersTextBoxColumns = New DataGridTextBoxColumn()
-        AmetersTextBoxColumns.HeaderText = "Log Type Description"
+        columnStyle = New DataGridTextBoxColumn()
+        columnStyle.HeaderText = "Log Type Description"
 
-        AmetersTextBoxColumns.MappingName = "fldLogTypeDescription"
-        AmetersTextBoxColumns.ReadOnly = False
+        columnStyle.MappingName = "fldLogTypeDescription"
+        columnStyle.ReadOnly = False
 
-        AmetersTextBoxColumns.Width = 450
-        dataGrid1TableStyle.GridColumnStyles.Add(AmetersTextBoxColumns)
+        columnStyle.Width = 450
+        dataGrid1TableStyle.GridColumnStyles.Add(columnStyle)
 
         ' Displays fldLogTypeActive as a check box. The variable is typed as
         ' DataGridColumnStyle, so it can hold this bool column as well as text columns.
-        AmetersTextBoxColumns = New DataGridBoolColumn()
-        AmetersTextBoxColumns.HeaderText = "Log Type Active"
+        columnStyle = New DataGridBoolColumn()
+        columnStyle.HeaderText = "Log Type Active"
 
-        AmetersTextBoxColumns.MappingName = "fldLogTypeActive"
-        AmetersTextBoxColumns.ReadOnly = False
+        columnStyle.MappingName = "fldLogTypeActive"
+        columnStyle.ReadOnly = False
 
-        AmetersTextBoxColumns.Width = 135
-        dataGrid1TableStyle.GridColumnStyles.Add(AmetersTextBoxColumns)
+        columnStyle.Width = 135
+        dataGrid1TableStyle.GridColumnStyles.Add(columnStyle)
 
 
         ' These settings are copied from the grid once. The table style's values win

@@ -307,79 +307,79 @@ Public Class LogViewDataGrid : Inherits Deklarit.Components.DeklaritDataGrid
         dataGrid1TableStyle.MappingName = "Log"
 
 
-        Dim AmetersTextBoxColumns As DataGridColumnStyle = Nothing
+        Dim columnStyle As DataGridColumnStyle = Nothing
 
-        AmetersTextBoxColumns = New DataGridTextBoxColumn()
-        CType(AmetersTextBoxColumns, DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right
-        AmetersTextBoxColumns.HeaderText = "fld Log ID"
+        columnStyle = New DataGridTextBoxColumn()
+        CType(columnStyle, DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right
+        columnStyle.HeaderText = "fld Log ID"
 
-        AmetersTextBoxColumns.MappingName = "fldLogID"
+        columnStyle.MappingName = "fldLogID"
         ' Every column in this style is read-only, so the grid only displays rows.
-        AmetersTextBoxColumns.ReadOnly = True
+        columnStyle.ReadOnly = True
 
-        AmetersTextBoxColumns.Width = 108
-        dataGrid1TableStyle.GridColumnStyles.Add(AmetersTextBoxColumns)
+        columnStyle.Width = 108
+        dataGrid1TableStyle.GridColumnStyles.Add(columnStyle)
 
-        AmetersTextBoxColumns = New Deklarit.WinHelper.DataGridDateTimePickerColumn()
+        columnStyle = New Deklarit.WinHelper.DataGridDateTimePickerColumn()
         ' Shows the day without a leading zero, a two-digit month, a four-digit year, and
         ' 12-hour time with an AM/PM marker.
-        CType(AmetersTextBoxColumns, Deklarit.WinHelper.DataGridDateTimePickerColumn).Picker.CustomFormat = "d/MM/yyyy h:mm tt"
-        CType(AmetersTextBoxColumns, Deklarit.WinHelper.DataGridDateTimePickerColumn).Picker.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+        CType(columnStyle, Deklarit.WinHelper.DataGridDateTimePickerColumn).Picker.CustomFormat = "d/MM/yyyy h:mm tt"
+        CType(columnStyle, Deklarit.WinHelper.DataGridDateTimePickerColumn).Picker.Format = System.Windows.Forms.DateTimePickerFormat.Custom
 
-        AmetersTextBoxColumns.HeaderText = "fld Log Date Time"
+        columnStyle.HeaderText = "fld Log Date Time"
 
-        AmetersTextBoxColumns.MappingName = "fldLogDateTime"
-        AmetersTextBoxColumns.ReadOnly = True
+        columnStyle.MappingName = "fldLogDateTime"
+        columnStyle.ReadOnly = True
 
-        AmetersTextBoxColumns.Width = 153
-        dataGrid1TableStyle.GridColumnStyles.Add(AmetersTextBoxColumns)
+        columnStyle.Width = 153
+        dataGrid1TableStyle.GridColumnStyles.Add(columnStyle)
 
-        AmetersTextBoxColumns = New DataGridTextBoxColumn()
-        CType(AmetersTextBoxColumns, DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right
-        AmetersTextBoxColumns.HeaderText = "fld Log Type ID"
+        columnStyle = New DataGridTextBoxColumn()
+        CType(columnStyle, DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right
+        columnStyle.HeaderText = "fld Log Type ID"
 
-        AmetersTextBoxColumns.MappingName = "fldLogTypeID"
-        AmetersTextBoxColumns.ReadOnly = True
+        columnStyle.MappingName = "fldLogTypeID"
+        columnStyle.ReadOnly = True
 
-        AmetersTextBoxColumns.Width = 135
-        dataGrid1TableStyle.GridColumnStyles.Add(AmetersTextBoxColumns)
+        columnStyle.Width = 135
+        dataGrid1TableStyle.GridColumnStyles.Add(columnStyle)
 
-        AmetersTextBoxColumns = New DataGridTextBoxColumn()
-        AmetersTextBoxColumns.HeaderText = "fld Log Type Description"
+        columnStyle = New DataGridTextBoxColumn()
+        columnStyle.HeaderText = "fld Log Type Description"
 
-        AmetersTextBoxColumns.MappingName = "fldLogTypeDescription"
-        AmetersTextBoxColumns.ReadOnly = True
+        columnStyle.MappingName = "fldLogTypeDescription"
+        columnStyle.ReadOnly = True
 
-        AmetersTextBoxColumns.Width = 450
-        dataGrid1TableStyle.GridColumnStyles.Add(AmetersTextBoxColumns)
+        columnStyle.Width = 450
+        dataGrid1TableStyle.GridColumnStyles.Add(columnStyle)
 
-        AmetersTextBoxColumns = New DataGridTextBoxColumn()
-        CType(AmetersTextBoxColumns, DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right
-        AmetersTextBoxColumns.HeaderText = "Employee ID"
+        columnStyle = New DataGridTextBoxColumn()
+        CType(columnStyle, DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right
+        columnStyle.HeaderText = "Employee ID"
 
-        AmetersTextBoxColumns.MappingName = "EmployeeID"
-        AmetersTextBoxColumns.ReadOnly = True
+        columnStyle.MappingName = "EmployeeID"
+        columnStyle.ReadOnly = True
 
-        AmetersTextBoxColumns.Width = 99
-        dataGrid1TableStyle.GridColumnStyles.Add(AmetersTextBoxColumns)
+        columnStyle.Width = 99
+        dataGrid1TableStyle.GridColumnStyles.Add(columnStyle)
 
-        AmetersTextBoxColumns = New DataGridTextBoxColumn()
-        AmetersTextBoxColumns.HeaderText = "Employee First Name"
+        columnStyle = New DataGridTextBoxColumn()
+        columnStyle.HeaderText = "Employee First Name"
 
-        AmetersTextBoxColumns.MappingName = "EmployeeFirstName"
-        AmetersTextBoxColumns.ReadOnly = True
+        columnStyle.MappingName = "EmployeeFirstName"
+        columnStyle.ReadOnly = True
 
-        AmetersTextBoxColumns.Width = 450
-        dataGrid1TableStyle.GridColumnStyles.Add(AmetersTextBoxColumns)
+        columnStyle.Width = 450
+        dataGrid1TableStyle.GridColumnStyles.Add(columnStyle)
 
-        AmetersTextBoxColumns = New DataGridTextBoxColumn()
-        AmetersTextBoxColumns.HeaderText = "Employee Last Name"
+        columnStyle = New DataGridTextBoxColumn()
+        columnStyle.HeaderText = "Employee Last Name"
 
-        AmetersTextBoxColumns.MappingName = "EmployeeLastName"
-        AmetersTextBoxColumns.ReadOnly = True
+        columnStyle.MappingName = "EmployeeLastName"
+        columnStyle.ReadOnly = True
 
-        AmetersTextBoxColumns.Width = 450
-        dataGrid1TableStyle.GridColumnStyles.Add(AmetersTextBoxColumns)
+        columnStyle.Width = 450
+        dataGrid1TableStyle.GridColumnStyles.Add(columnStyle)
 
 
         ' Appearance is copied from the grid when the style is built. The table style's values
