@@ -287,44 +287,44 @@ Public Class OrderViewDataGrid
         grdTableStyleOrders.MappingName = "Orders"
         ' One variable is reused for every column. Each New creates a separate column object
         ' before it is added, so the added columns stay distinct.
-        Dim grdColumnStyleOrderID As DataGridColumnStyle = Nothing
-        grdColumnStyleOrderID = New DataGridTextBoxColumn
-        grdColumnStyleOrderID.Alignment = HorizontalAlignment.Right
-        grdColumnStyleOrderID.HeaderText = "Order ID"
-        grdColumnStyleOrderID.MappingName = "OrderID"
-        grdColumnStyleOrderID.ReadOnly = True
-        grdColumnStyleOrderID.Width = 72
-        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyleOrderID)
-        grdColumnStyleOrderID = New DataGridTextBoxColumn
-        grdColumnStyleOrderID.HeaderText = "Employee First Name"
-        grdColumnStyleOrderID.MappingName = "EmployeeFirstName"
-        grdColumnStyleOrderID.ReadOnly = True
-        grdColumnStyleOrderID.Width = 450
-        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyleOrderID)
-        grdColumnStyleOrderID = New DataGridTextBoxColumn
-        grdColumnStyleOrderID.HeaderText = "Employee Last Name"
-        grdColumnStyleOrderID.MappingName = "EmployeeLastName"
-        grdColumnStyleOrderID.ReadOnly = True
-        grdColumnStyleOrderID.Width = 450
-        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyleOrderID)
-        grdColumnStyleOrderID = New DataGridTextBoxColumn
-        grdColumnStyleOrderID.HeaderText = "Company Name"
-        grdColumnStyleOrderID.MappingName = "CompanyName"
-        grdColumnStyleOrderID.ReadOnly = True
-        grdColumnStyleOrderID.Width = 450
-        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyleOrderID)
-        grdColumnStyleOrderID = New DataGridTextBoxColumn
-        grdColumnStyleOrderID.HeaderText = "Company Phone"
-        grdColumnStyleOrderID.MappingName = "CompanyTel"
-        grdColumnStyleOrderID.ReadOnly = True
-        grdColumnStyleOrderID.Width = 450
-        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyleOrderID)
-        grdColumnStyleOrderID = New DataGridTextBoxColumn
-        grdColumnStyleOrderID.HeaderText = "Order No"
-        grdColumnStyleOrderID.MappingName = "OrderNo"
-        grdColumnStyleOrderID.ReadOnly = True
-        grdColumnStyleOrderID.Width = 90
-        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyleOrderID)
+        Dim grdColumnStyle As DataGridColumnStyle = Nothing
+        grdColumnStyle = New DataGridTextBoxColumn
+        grdColumnStyle.Alignment = HorizontalAlignment.Right
+        grdColumnStyle.HeaderText = "Order ID"
+        grdColumnStyle.MappingName = "OrderID"
+        grdColumnStyle.ReadOnly = True
+        grdColumnStyle.Width = 72
+        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyle)
+        grdColumnStyle = New DataGridTextBoxColumn
+        grdColumnStyle.HeaderText = "Employee First Name"
+        grdColumnStyle.MappingName = "EmployeeFirstName"
+        grdColumnStyle.ReadOnly = True
+        grdColumnStyle.Width = 450
+        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyle)
+        grdColumnStyle = New DataGridTextBoxColumn
+        grdColumnStyle.HeaderText = "Employee Last Name"
+        grdColumnStyle.MappingName = "EmployeeLastName"
+        grdColumnStyle.ReadOnly = True
+        grdColumnStyle.Width = 450
+        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyle)
+        grdColumnStyle = New DataGridTextBoxColumn
+        grdColumnStyle.HeaderText = "Company Name"
+        grdColumnStyle.MappingName = "CompanyName"
+        grdColumnStyle.ReadOnly = True
+        grdColumnStyle.Width = 450
+        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyle)
+        grdColumnStyle = New DataGridTextBoxColumn
+        grdColumnStyle.HeaderText = "Company Phone"
+        grdColumnStyle.MappingName = "CompanyTel"
+        grdColumnStyle.ReadOnly = True
+        grdColumnStyle.Width = 450
+        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyle)
+        grdColumnStyle = New DataGridTextBoxColumn
+        grdColumnStyle.HeaderText = "Order No"
+        grdColumnStyle.MappingName = "OrderNo"
+        grdColumnStyle.ReadOnly = True
+        grdColumnStyle.Width = 90
+        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyle)
         Dim dtpColumn As DataGridDateTimePickerColumn
 
         dtpColumn = New DataGridDateTimePickerColumn
@@ -333,84 +333,84 @@ Public Class OrderViewDataGrid
         dtpColumn.Picker.CustomFormat = "d/MM/yyyy h:mm tt"
         dtpColumn.Picker.Format = DateTimePickerFormat.Custom
 
-        grdColumnStyleOrderID = dtpColumn
-        grdColumnStyleOrderID.HeaderText = "Ordered Date"
-        grdColumnStyleOrderID.MappingName = "OrderedDate"
-        grdColumnStyleOrderID.ReadOnly = True
-        grdColumnStyleOrderID.Width = 153
-        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyleOrderID)
-        grdColumnStyleOrderID = New DataGridTextBoxColumn
-        grdColumnStyleOrderID.Alignment = HorizontalAlignment.Right
+        grdColumnStyle = dtpColumn
+        grdColumnStyle.HeaderText = "Ordered Date"
+        grdColumnStyle.MappingName = "OrderedDate"
+        grdColumnStyle.ReadOnly = True
+        grdColumnStyle.Width = 153
+        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyle)
+        grdColumnStyle = New DataGridTextBoxColumn
+        grdColumnStyle.Alignment = HorizontalAlignment.Right
         ' Two fixed decimals, so 7.1 shows as 7.10 and 3 as 3.00.
-        CType(grdColumnStyleOrderID, DataGridTextBoxColumn).Format = "F2"
-        grdColumnStyleOrderID.HeaderText = "Order Total Weight"
-        grdColumnStyleOrderID.MappingName = "OrderTotalWeight"
-        grdColumnStyleOrderID.ReadOnly = True
-        grdColumnStyleOrderID.Width = 162
-        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyleOrderID)
-        grdColumnStyleOrderID = New DataGridTextBoxColumn
-        grdColumnStyleOrderID.Alignment = HorizontalAlignment.Right
-        CType(grdColumnStyleOrderID, DataGridTextBoxColumn).Format = "F2"
-        grdColumnStyleOrderID.HeaderText = "Order Total Cost"
-        grdColumnStyleOrderID.MappingName = "OrderTotalCost"
-        grdColumnStyleOrderID.ReadOnly = True
-        grdColumnStyleOrderID.Width = 144
-        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyleOrderID)
-        grdColumnStyleOrderID = New DataGridBoolColumn
-        grdColumnStyleOrderID.HeaderText = "Order Packaged"
-        grdColumnStyleOrderID.MappingName = "OrderPackaged"
-        grdColumnStyleOrderID.ReadOnly = True
-        grdColumnStyleOrderID.Width = 126
-        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyleOrderID)
-        grdColumnStyleOrderID = New DataGridBoolColumn
-        grdColumnStyleOrderID.HeaderText = "Order Half Packaged"
-        grdColumnStyleOrderID.MappingName = "OrderHalfPackaged"
-        grdColumnStyleOrderID.ReadOnly = True
-        grdColumnStyleOrderID.Width = 171
-        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyleOrderID)
+        CType(grdColumnStyle, DataGridTextBoxColumn).Format = "F2"
+        grdColumnStyle.HeaderText = "Order Total Weight"
+        grdColumnStyle.MappingName = "OrderTotalWeight"
+        grdColumnStyle.ReadOnly = True
+        grdColumnStyle.Width = 162
+        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyle)
+        grdColumnStyle = New DataGridTextBoxColumn
+        grdColumnStyle.Alignment = HorizontalAlignment.Right
+        CType(grdColumnStyle, DataGridTextBoxColumn).Format = "F2"
+        grdColumnStyle.HeaderText = "Order Total Cost"
+        grdColumnStyle.MappingName = "OrderTotalCost"
+        grdColumnStyle.ReadOnly = True
+        grdColumnStyle.Width = 144
+        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyle)
+        grdColumnStyle = New DataGridBoolColumn
+        grdColumnStyle.HeaderText = "Order Packaged"
+        grdColumnStyle.MappingName = "OrderPackaged"
+        grdColumnStyle.ReadOnly = True
+        grdColumnStyle.Width = 126
+        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyle)
+        grdColumnStyle = New DataGridBoolColumn
+        grdColumnStyle.HeaderText = "Order Half Packaged"
+        grdColumnStyle.MappingName = "OrderHalfPackaged"
+        grdColumnStyle.ReadOnly = True
+        grdColumnStyle.Width = 171
+        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyle)
 
         dtpColumn = New DataGridDateTimePickerColumn
 
         dtpColumn.Picker.CustomFormat = "d/MM/yyyy h:mm tt"
         dtpColumn.Picker.Format = DateTimePickerFormat.Custom
 
-        grdColumnStyleOrderID = dtpColumn
-        grdColumnStyleOrderID.HeaderText = "Order Checkout Date"
-        grdColumnStyleOrderID.MappingName = "OrderCheckoutDate"
-        grdColumnStyleOrderID.ReadOnly = True
-        grdColumnStyleOrderID.Width = 171
-        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyleOrderID)
-        grdColumnStyleOrderID = New DataGridTextBoxColumn
-        grdColumnStyleOrderID.Alignment = HorizontalAlignment.Right
-        grdColumnStyleOrderID.HeaderText = "Company Truck Run No"
-        grdColumnStyleOrderID.MappingName = "CompanyTruckRunNo"
-        grdColumnStyleOrderID.ReadOnly = True
-        grdColumnStyleOrderID.Width = 180
-        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyleOrderID)
-        grdColumnStyleOrderID = New DataGridBoolColumn
-        grdColumnStyleOrderID.HeaderText = "Order Inactive"
-        grdColumnStyleOrderID.MappingName = "OrderInactive"
-        grdColumnStyleOrderID.ReadOnly = True
-        grdColumnStyleOrderID.Width = 126
-        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyleOrderID)
-        grdColumnStyleOrderID = New DataGridBoolColumn
-        grdColumnStyleOrderID.HeaderText = "Order Ready"
-        grdColumnStyleOrderID.MappingName = "OrderReady"
-        grdColumnStyleOrderID.ReadOnly = True
-        grdColumnStyleOrderID.Width = 99
-        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyleOrderID)
-        grdColumnStyleOrderID = New DataGridBoolColumn
-        grdColumnStyleOrderID.HeaderText = "Order Exported"
-        grdColumnStyleOrderID.MappingName = "OrderExported"
-        grdColumnStyleOrderID.ReadOnly = True
-        grdColumnStyleOrderID.Width = 126
-        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyleOrderID)
-        grdColumnStyleOrderID = New DataGridTextBoxColumn
-        grdColumnStyleOrderID.HeaderText = "Order Account ID"
-        grdColumnStyleOrderID.MappingName = "OrderAccountID"
-        grdColumnStyleOrderID.ReadOnly = True
-        grdColumnStyleOrderID.Width = 450
-        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyleOrderID)
+        grdColumnStyle = dtpColumn
+        grdColumnStyle.HeaderText = "Order Checkout Date"
+        grdColumnStyle.MappingName = "OrderCheckoutDate"
+        grdColumnStyle.ReadOnly = True
+        grdColumnStyle.Width = 171
+        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyle)
+        grdColumnStyle = New DataGridTextBoxColumn
+        grdColumnStyle.Alignment = HorizontalAlignment.Right
+        grdColumnStyle.HeaderText = "Company Truck Run No"
+        grdColumnStyle.MappingName = "CompanyTruckRunNo"
+        grdColumnStyle.ReadOnly = True
+        grdColumnStyle.Width = 180
+        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyle)
+        grdColumnStyle = New DataGridBoolColumn
+        grdColumnStyle.HeaderText = "Order Inactive"
+        grdColumnStyle.MappingName = "OrderInactive"
+        grdColumnStyle.ReadOnly = True
+        grdColumnStyle.Width = 126
+        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyle)
+        grdColumnStyle = New DataGridBoolColumn
+        grdColumnStyle.HeaderText = "Order Ready"
+        grdColumnStyle.MappingName = "OrderReady"
+        grdColumnStyle.ReadOnly = True
+        grdColumnStyle.Width = 99
+        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyle)
+        grdColumnStyle = New DataGridBoolColumn
+        grdColumnStyle.HeaderText = "Order Exported"
+        grdColumnStyle.MappingName = "OrderExported"
+        grdColumnStyle.ReadOnly = True
+        grdColumnStyle.Width = 126
+        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyle)
+        grdColumnStyle = New DataGridTextBoxColumn
+        grdColumnStyle.HeaderText = "Order Account ID"
+        grdColumnStyle.MappingName = "OrderAccountID"
+        grdColumnStyle.ReadOnly = True
+        grdColumnStyle.Width = 450
+        grdTableStyleOrders.GridColumnStyles.Add(grdColumnStyle)
         ' These values are copied from the grid when the style is built. Because the style is
         ' not rebuilt while one exists, later changes to the grid's colours or flags do not
         ' reach it.
@@ -486,7 +486,7 @@ Public Class OrderViewDataGrid
         If Not TypeOf sender Is System.Windows.Forms.VScrollBar Then Exit Sub
         Dim myScrollBar As System.Windows.Forms.ScrollBar = sender
         ' The position is saved before loading because adding rows changes the scroll range.
-        Dim startRow As Integer = myScrollBar.Value
+        Dim savedPosition As Integer = myScrollBar.Value
         ' A page loads once the visible window touches the bottom. For example, with Maximum
         ' 60, LargeChange 20 and Value 40, 40 + 20 is not below 60, so m_StartRow moves from 0
         ' to 60 and rows 60 to 119 are requested.
@@ -499,6 +499,6 @@ Public Class OrderViewDataGrid
         ' Restoring the saved position keeps the view where the user was. ScrollBar.Value
         ' raises ValueChanged only when the value actually changes, so this line re-enters the
         ' handler only if loading moved the bar.
-        myScrollBar.Value = startRow
+        myScrollBar.Value = savedPosition
     End Sub
 End Class
