@@ -389,9 +389,9 @@ columnStyle.Width = 450
 tableStyle.GridColumnStyles.Add(columnStyle)
         columnStyle = new DataGridTextBoxColumn()
 CType((columnStyle), DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right 
-Dim DataGridStringFormatItemUnitPrice As DataGridTextBoxColumn = columnStyle
+Dim textColumn As DataGridTextBoxColumn = columnStyle
 ' F2 shows two decimals, so 3.5 appears as 3.50.
-DataGridStringFormatItemUnitPrice.Format = "F2"
+textColumn.Format = "F2"
 columnStyle.HeaderText = "Item Unit Price" 
 columnStyle.MappingName = "ItemUnitPrice" 
 columnStyle.ReadOnly = True 
@@ -401,8 +401,8 @@ tableStyle.GridColumnStyles.Add(columnStyle)
 CType((columnStyle), DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right 
 ' The same variable is reused to set F2 on quantity, total and weight, so those
 ' columns also show two decimals.
-DataGridStringFormatItemUnitPrice = columnStyle
-DataGridStringFormatItemUnitPrice.Format = "F2"
+textColumn = columnStyle
+textColumn.Format = "F2"
 columnStyle.HeaderText = "Item Quantity" 
 columnStyle.MappingName = "ItemQuantity" 
 columnStyle.ReadOnly = True 
@@ -410,8 +410,8 @@ columnStyle.Width = 117
 tableStyle.GridColumnStyles.Add(columnStyle)
         columnStyle = new DataGridTextBoxColumn()
 CType((columnStyle), DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right 
-DataGridStringFormatItemUnitPrice = columnStyle
-DataGridStringFormatItemUnitPrice.Format = "F2"
+textColumn = columnStyle
+textColumn.Format = "F2"
 columnStyle.HeaderText = "Item Total Price" 
 columnStyle.MappingName = "ItemTotalPrice" 
 columnStyle.ReadOnly = True 
@@ -419,8 +419,8 @@ columnStyle.Width = 144
 tableStyle.GridColumnStyles.Add(columnStyle)
         columnStyle = new DataGridTextBoxColumn()
 CType((columnStyle), DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right 
-DataGridStringFormatItemUnitPrice = columnStyle
-DataGridStringFormatItemUnitPrice.Format = "F2"
+textColumn = columnStyle
+textColumn.Format = "F2"
 columnStyle.HeaderText = "Order Item Weight" 
 columnStyle.MappingName = "OrderItemWeight" 
 columnStyle.ReadOnly = True 

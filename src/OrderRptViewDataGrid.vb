@@ -390,9 +390,9 @@ columnStyle.Width = 450
 tableStyle.GridColumnStyles.Add(columnStyle)
         columnStyle = new DataGridTextBoxColumn()
 CType((columnStyle), DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right 
-Dim DataGridStringFormatItemUnitPrice As DataGridTextBoxColumn = columnStyle
+Dim textColumn As DataGridTextBoxColumn = columnStyle
 ' F2 fixes two decimals, for example 12 shows as 12.00.
-DataGridStringFormatItemUnitPrice.Format = "F2"
+textColumn.Format = "F2"
 columnStyle.HeaderText = "Item Unit Price" 
 columnStyle.MappingName = "ItemUnitPrice" 
 columnStyle.ReadOnly = True 
@@ -401,8 +401,8 @@ tableStyle.GridColumnStyles.Add(columnStyle)
         columnStyle = new DataGridTextBoxColumn()
 CType((columnStyle), DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right 
 ' The variable is reused so that quantity, total and weight all get the F2 format too.
-DataGridStringFormatItemUnitPrice = columnStyle
-DataGridStringFormatItemUnitPrice.Format = "F2"
+textColumn = columnStyle
+textColumn.Format = "F2"
 columnStyle.HeaderText = "Item Quantity" 
 columnStyle.MappingName = "ItemQuantity" 
 columnStyle.ReadOnly = True 
@@ -410,8 +410,8 @@ columnStyle.Width = 117
 tableStyle.GridColumnStyles.Add(columnStyle)
         columnStyle = new DataGridTextBoxColumn()
 CType((columnStyle), DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right 
-DataGridStringFormatItemUnitPrice = columnStyle
-DataGridStringFormatItemUnitPrice.Format = "F2"
+textColumn = columnStyle
+textColumn.Format = "F2"
 columnStyle.HeaderText = "Item Total Price" 
 columnStyle.MappingName = "ItemTotalPrice" 
 columnStyle.ReadOnly = True 
@@ -419,8 +419,8 @@ columnStyle.Width = 144
 tableStyle.GridColumnStyles.Add(columnStyle)
         columnStyle = new DataGridTextBoxColumn()
 CType((columnStyle), DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right 
-DataGridStringFormatItemUnitPrice = columnStyle
-DataGridStringFormatItemUnitPrice.Format = "F2"
+textColumn = columnStyle
+textColumn.Format = "F2"
 columnStyle.HeaderText = "Order Item Weight" 
 columnStyle.MappingName = "OrderItemWeight" 
 columnStyle.ReadOnly = True 
