@@ -206,16 +206,16 @@ Public Class EmployeePositionDataGrid
 		' This must equal the name of the DataTable behind dv1, or the grid will not use this
 		' style.
 		dgTable.MappingName = "EmployeePosition"
-		Dim dgTextBoxColumn As DataGridColumnStyle = Nothing
+		Dim dgColumn As DataGridColumnStyle = Nothing
 
 		' Adds the columns to the DataGridTableStyle and 
 		' specifies which DataColumn object they are mapped to.  
-		dgTextBoxColumn = New DataGridTextBoxColumn
-		dgTextBoxColumn.HeaderText = "Employee Position"
-		dgTextBoxColumn.MappingName = "EmployeePosition"
-		dgTextBoxColumn.ReadOnly = False
-		dgTextBoxColumn.Width = 153
-		dgTable.GridColumnStyles.Add(dgTextBoxColumn)
+		dgColumn = New DataGridTextBoxColumn
+		dgColumn.HeaderText = "Employee Position"
+		dgColumn.MappingName = "EmployeePosition"
+		dgColumn.ReadOnly = False
+		dgColumn.Width = 153
+		dgTable.GridColumnStyles.Add(dgColumn)
 
 		' A table style has its own colors and flags, which replace the grid's once it is added.
 		' The grid's current settings are therefore copied across.
@@ -461,86 +461,86 @@ Public Class EmployeeViewDataGrid
 		' "Employee" is the table the view is bound to, dsEmployeeViewDataSet1.Employee, not the
 		' name of the data set.
 		dgTable.MappingName = "Employee"
-		Dim dgTextBoxColumn As DataGridColumnStyle = Nothing
+		Dim dgColumn As DataGridColumnStyle = Nothing
 
 		' Adds the columns to the DataGridTableStyle and 
 		' specifies which DataColumn object they are mapped to.  
-		dgTextBoxColumn = New DataGridTextBoxColumn
+		dgColumn = New DataGridTextBoxColumn
 		' Right alignment is used for the numeric ID columns.
-		dgTextBoxColumn.Alignment = HorizontalAlignment.Right
-		dgTextBoxColumn.HeaderText = "Employee ID"
-		dgTextBoxColumn.MappingName = "EmployeeID"
+		dgColumn.Alignment = HorizontalAlignment.Right
+		dgColumn.HeaderText = "Employee ID"
+		dgColumn.MappingName = "EmployeeID"
 		' Every column here is read-only, so edits go nowhere even when the grid itself allows
 		' editing.
-		dgTextBoxColumn.ReadOnly = True
-		dgTextBoxColumn.Width = 99
-		dgTable.GridColumnStyles.Add(dgTextBoxColumn)
+		dgColumn.ReadOnly = True
+		dgColumn.Width = 99
+		dgTable.GridColumnStyles.Add(dgColumn)
 
-		dgTextBoxColumn = New DataGridTextBoxColumn
-		dgTextBoxColumn.HeaderText = "Employee First Name"
-		dgTextBoxColumn.MappingName = "EmployeeFirstName"
-		dgTextBoxColumn.ReadOnly = True
-		dgTextBoxColumn.Width = 450
-		dgTable.GridColumnStyles.Add(dgTextBoxColumn)
+		dgColumn = New DataGridTextBoxColumn
+		dgColumn.HeaderText = "Employee First Name"
+		dgColumn.MappingName = "EmployeeFirstName"
+		dgColumn.ReadOnly = True
+		dgColumn.Width = 450
+		dgTable.GridColumnStyles.Add(dgColumn)
 
-		dgTextBoxColumn = New DataGridTextBoxColumn
-		dgTextBoxColumn.HeaderText = "Employee Last Name"
-		dgTextBoxColumn.MappingName = "EmployeeLastName"
-		dgTextBoxColumn.ReadOnly = True
-		dgTextBoxColumn.Width = 450
-		dgTable.GridColumnStyles.Add(dgTextBoxColumn)
+		dgColumn = New DataGridTextBoxColumn
+		dgColumn.HeaderText = "Employee Last Name"
+		dgColumn.MappingName = "EmployeeLastName"
+		dgColumn.ReadOnly = True
+		dgColumn.Width = 450
+		dgTable.GridColumnStyles.Add(dgColumn)
 
-		dgTextBoxColumn = New DataGridTextBoxColumn
-		dgTextBoxColumn.HeaderText = "Employee Phone"
-		dgTextBoxColumn.MappingName = "EmployeePhone"
-		dgTextBoxColumn.ReadOnly = True
-		dgTextBoxColumn.Width = 135
-		dgTable.GridColumnStyles.Add(dgTextBoxColumn)
+		dgColumn = New DataGridTextBoxColumn
+		dgColumn.HeaderText = "Employee Phone"
+		dgColumn.MappingName = "EmployeePhone"
+		dgColumn.ReadOnly = True
+		dgColumn.Width = 135
+		dgTable.GridColumnStyles.Add(dgColumn)
 
-		dgTextBoxColumn = New DataGridTextBoxColumn
-		dgTextBoxColumn.Alignment = HorizontalAlignment.Right
-		dgTextBoxColumn.HeaderText = "Employee Position ID"
-		dgTextBoxColumn.MappingName = "EmployeePositionID"
-		dgTextBoxColumn.ReadOnly = True
-		dgTextBoxColumn.Width = 180
-		dgTable.GridColumnStyles.Add(dgTextBoxColumn)
+		dgColumn = New DataGridTextBoxColumn
+		dgColumn.Alignment = HorizontalAlignment.Right
+		dgColumn.HeaderText = "Employee Position ID"
+		dgColumn.MappingName = "EmployeePositionID"
+		dgColumn.ReadOnly = True
+		dgColumn.Width = 180
+		dgTable.GridColumnStyles.Add(dgColumn)
 
-		dgTextBoxColumn = New DataGridTextBoxColumn
-		dgTextBoxColumn.HeaderText = "Employee Position"
-		dgTextBoxColumn.MappingName = "EmployeePosition"
-		dgTextBoxColumn.ReadOnly = True
-		dgTextBoxColumn.Width = 450
-		dgTable.GridColumnStyles.Add(dgTextBoxColumn)
+		dgColumn = New DataGridTextBoxColumn
+		dgColumn.HeaderText = "Employee Position"
+		dgColumn.MappingName = "EmployeePosition"
+		dgColumn.ReadOnly = True
+		dgColumn.Width = 450
+		dgTable.GridColumnStyles.Add(dgColumn)
 
-		dgTextBoxColumn = New DataGridTextBoxColumn
-		dgTextBoxColumn.HeaderText = "Employee Note"
-		dgTextBoxColumn.MappingName = "EmployeeNote"
-		dgTextBoxColumn.ReadOnly = True
-		dgTextBoxColumn.Width = 450
-		dgTable.GridColumnStyles.Add(dgTextBoxColumn)
+		dgColumn = New DataGridTextBoxColumn
+		dgColumn.HeaderText = "Employee Note"
+		dgColumn.MappingName = "EmployeeNote"
+		dgColumn.ReadOnly = True
+		dgColumn.Width = 450
+		dgTable.GridColumnStyles.Add(dgColumn)
 
 		' A check-box column. The variable is typed as DataGridColumnStyle so it can hold both
 		' column kinds.
-		dgTextBoxColumn = New DataGridBoolColumn
-		dgTextBoxColumn.HeaderText = "Employee Inactive"
-		dgTextBoxColumn.MappingName = "EmployeeInactive"
-		dgTextBoxColumn.ReadOnly = True
-		dgTextBoxColumn.Width = 153
-		dgTable.GridColumnStyles.Add(dgTextBoxColumn)
+		dgColumn = New DataGridBoolColumn
+		dgColumn.HeaderText = "Employee Inactive"
+		dgColumn.MappingName = "EmployeeInactive"
+		dgColumn.ReadOnly = True
+		dgColumn.Width = 153
+		dgTable.GridColumnStyles.Add(dgColumn)
 
-		dgTextBoxColumn = New DataGridTextBoxColumn
-		dgTextBoxColumn.HeaderText = "Employee User Name"
-		dgTextBoxColumn.MappingName = "EmployeeDomainUser"
-		dgTextBoxColumn.ReadOnly = True
-		dgTextBoxColumn.Width = 450
-		dgTable.GridColumnStyles.Add(dgTextBoxColumn)
+		dgColumn = New DataGridTextBoxColumn
+		dgColumn.HeaderText = "Employee User Name"
+		dgColumn.MappingName = "EmployeeDomainUser"
+		dgColumn.ReadOnly = True
+		dgColumn.Width = 450
+		dgTable.GridColumnStyles.Add(dgColumn)
 
-		dgTextBoxColumn = New DataGridBoolColumn
-		dgTextBoxColumn.HeaderText = "Employee Pa"
-		dgTextBoxColumn.MappingName = "EmployeeMaster"
-		dgTextBoxColumn.ReadOnly = True
-		dgTextBoxColumn.Width = 99
-		dgTable.GridColumnStyles.Add(dgTextBoxColumn)
+		dgColumn = New DataGridBoolColumn
+		dgColumn.HeaderText = "Employee Pa"
+		dgColumn.MappingName = "EmployeeMaster"
+		dgColumn.ReadOnly = True
+		dgColumn.Width = 99
+		dgTable.GridColumnStyles.Add(dgColumn)
 
 		dgTable.AlternatingBackColor = dataGrid.AlternatingBackColor
 		dgTable.BackColor = dataGrid.BackColor
@@ -744,24 +744,24 @@ Public Class GroupDataGrid
 		Dim dgTable As DataGridTableStyle = New DataGridTableStyle
 		' This must match the table bound through dv1, dsGroupDataSet1.Group.
 		dgTable.MappingName = "Group"
-		Dim dgTextBoxColumn As DataGridColumnStyle = Nothing
+		Dim dgColumn As DataGridColumnStyle = Nothing
 
 		' Adds the columns to the DataGridTableStyle and 
 		' specifies which DataColumn object they are mapped to.  
-		dgTextBoxColumn = New DataGridTextBoxColumn
-		dgTextBoxColumn.HeaderText = "Name"
-		dgTextBoxColumn.MappingName = "GroupName"
-		dgTextBoxColumn.ReadOnly = False
-		dgTextBoxColumn.Width = 450
-		dgTable.GridColumnStyles.Add(dgTextBoxColumn)
+		dgColumn = New DataGridTextBoxColumn
+		dgColumn.HeaderText = "Name"
+		dgColumn.MappingName = "GroupName"
+		dgColumn.ReadOnly = False
+		dgColumn.Width = 450
+		dgTable.GridColumnStyles.Add(dgColumn)
 
 		' An editable check-box column.
-		dgTextBoxColumn = New DataGridBoolColumn
-		dgTextBoxColumn.HeaderText = "Active"
-		dgTextBoxColumn.MappingName = "GroupActive"
-		dgTextBoxColumn.ReadOnly = False
-		dgTextBoxColumn.Width = 54
-		dgTable.GridColumnStyles.Add(dgTextBoxColumn)
+		dgColumn = New DataGridBoolColumn
+		dgColumn.HeaderText = "Active"
+		dgColumn.MappingName = "GroupActive"
+		dgColumn.ReadOnly = False
+		dgColumn.Width = 54
+		dgTable.GridColumnStyles.Add(dgColumn)
 
 		dgTable.AlternatingBackColor = dataGrid.AlternatingBackColor
 		dgTable.BackColor = dataGrid.BackColor
