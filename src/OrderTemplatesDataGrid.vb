@@ -154,8 +154,8 @@ Public Class OrderTemplatesDataGrid
 					' Substring(6) drops the "FillBy" prefix. For example, "FillByCompanyID"
 					' becomes "FillPageByCompanyID". A name shorter than six characters throws
 					' ArgumentOutOfRangeException, which the Catch below does not handle.
-					Dim myMehtod As MethodInfo = daOrderTemplatesDataAdapter1.GetType().GetMethod("FillPageBy" + FillMethod.Substring(6))
-					InvokeFillByMethod(FillMethod, daOrderTemplatesDataAdapter1, dsOrderTemplatesDataSet1, myMehtod, 0, PageSize)
+					Dim myMethod As MethodInfo = daOrderTemplatesDataAdapter1.GetType().GetMethod("FillPageBy" + FillMethod.Substring(6))
+					InvokeFillByMethod(FillMethod, daOrderTemplatesDataAdapter1, dsOrderTemplatesDataSet1, myMethod, 0, PageSize)
 				End If
 			Else
 				If FillMethod = "Fill" Then
@@ -163,8 +163,8 @@ Public Class OrderTemplatesDataGrid
 				Else
 					' Without paging, the method name in FillMethod is looked up exactly as
 					' written.
-					Dim myMehtod As MethodInfo = daOrderTemplatesDataAdapter1.GetType().GetMethod(FillMethod)
-					InvokeFillByMethod(FillMethod, daOrderTemplatesDataAdapter1, dsOrderTemplatesDataSet1, myMehtod)
+					Dim myMethod As MethodInfo = daOrderTemplatesDataAdapter1.GetType().GetMethod(FillMethod)
+					InvokeFillByMethod(FillMethod, daOrderTemplatesDataAdapter1, dsOrderTemplatesDataSet1, myMethod)
 				End If
 			End If
 		Catch e As Deklarit.Exception
@@ -182,8 +182,8 @@ Public Class OrderTemplatesDataGrid
 				If FillMethod = "Fill" Then
 					daOrderTemplatesDataAdapter1.FillPage(dsOrderTemplatesDataSet1, startRow, PageSize)
 				Else
-					Dim myMehtod As MethodInfo = daOrderTemplatesDataAdapter1.GetType().GetMethod("FillPageBy" + FillMethod.Substring(6))
-					InvokeFillByMethod(FillMethod, daOrderTemplatesDataAdapter1, dsOrderTemplatesDataSet1, myMehtod, startRow, PageSize)
+					Dim myMethod As MethodInfo = daOrderTemplatesDataAdapter1.GetType().GetMethod("FillPageBy" + FillMethod.Substring(6))
+					InvokeFillByMethod(FillMethod, daOrderTemplatesDataAdapter1, dsOrderTemplatesDataSet1, myMethod, startRow, PageSize)
 				End If
 			End If
 		Catch e As Deklarit.Exception
