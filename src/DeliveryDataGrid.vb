@@ -299,10 +299,10 @@ Public Class DeliveryDataGrid
 			TableStyles.Clear
 			' A DataGrid picks a table style by matching MappingName to the table it shows.
 			' This style applies to Delivery, the next one to DeliveryDetails.
-			Dim deliveryDataGridTableStyle As DataGridTableStyle = GetTableStyleDelivery(dataGrid1)
-			TableStyles.Add(deliveryDataGridTableStyle)
-			deliveryDataGridTableStyle = GetTableStyleDeliveryDetails(dataGrid1)
-			TableStyles.Add(deliveryDataGridTableStyle)
+			Dim dataGridTableStyle As DataGridTableStyle = GetTableStyleDelivery(dataGrid1)
+			TableStyles.Add(dataGridTableStyle)
+			dataGridTableStyle = GetTableStyleDeliveryDetails(dataGrid1)
+			TableStyles.Add(dataGridTableStyle)
 		End If
 	End Sub
 

@@ -221,11 +221,11 @@ Public Class OrderTemplatesDataGrid
 
 			' The first style is for the template rows and the second for their detail rows. Each
 			' MappingName must equal its table's name, or the grid ignores that style.
-			Dim DefaultGridTableStyleOrderTemplates As DataGridTableStyle = GetTableStyleOrderTemplates(dataGrid1)
-			TableStyles.Add(DefaultGridTableStyleOrderTemplates)
+			Dim tableStyle As DataGridTableStyle = GetTableStyleOrderTemplates(dataGrid1)
+			TableStyles.Add(tableStyle)
 
-			DefaultGridTableStyleOrderTemplates = GetTableStyleOrderTemplatesDetails(dataGrid1)
-			TableStyles.Add(DefaultGridTableStyleOrderTemplates)
+			tableStyle = GetTableStyleOrderTemplatesDetails(dataGrid1)
+			TableStyles.Add(tableStyle)
 		End If
 
 	End Sub

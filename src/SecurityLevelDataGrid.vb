@@ -267,13 +267,13 @@ Public Class SecurityLevelDataGrid
 			TableStyles.Clear()
 
 			' Create the Master Table Style 
-			Dim dgTableStyleMaster As DataGridTableStyle = GetTableStyleSecurityLevel(dataGrid1)
+			Dim dgTableStyle As DataGridTableStyle = GetTableStyleSecurityLevel(dataGrid1)
 
-			TableStyles.Add(dgTableStyleMaster)
+			TableStyles.Add(dgTableStyle)
 
 			'Create the Detail Table Styles
-			dgTableStyleMaster = GetTableStyleSecurityLevelDetails(dataGrid1)
-			TableStyles.Add(dgTableStyleMaster)
+			dgTableStyle = GetTableStyleSecurityLevelDetails(dataGrid1)
+			TableStyles.Add(dgTableStyle)
 		End If
 
 	End Sub

@@ -192,12 +192,12 @@ Public Class SpecialsDataGrid
     Private Sub SetDataGridStyle(ByVal dataGrid1 As System.Windows.Forms.DataGrid)
         If Me.TableStyles.Count = 0 Then
             Me.TableStyles.Clear()
-            Dim TableStylespecials As System.Windows.Forms.DataGridTableStyle = GetTableStyleSpecials(dataGrid1)
-            Me.TableStyles.Add(TableStylespecials)
-            TableStylespecials = GetTableStyleSpecialsCompany(dataGrid1)
-            Me.TableStyles.Add(TableStylespecials)
-            TableStylespecials = GetTableStyleSpecialsProducts(dataGrid1)
-            Me.TableStyles.Add(TableStylespecials)
+            Dim tableStyle As System.Windows.Forms.DataGridTableStyle = GetTableStyleSpecials(dataGrid1)
+            Me.TableStyles.Add(tableStyle)
+            tableStyle = GetTableStyleSpecialsCompany(dataGrid1)
+            Me.TableStyles.Add(tableStyle)
+            tableStyle = GetTableStyleSpecialsProducts(dataGrid1)
+            Me.TableStyles.Add(tableStyle)
         End If
     End Sub
 
