@@ -30,7 +30,7 @@ Partial Class dgDeliveryRptViewUserDataGrid
   Private columnDeliveryDetailsCompanyAddress As System.Windows.Forms.DataGridTextBoxColumn
   Private columnDeliveryDetailsSuburbName As System.Windows.Forms.DataGridTextBoxColumn
   Private columnDeliveryDetailsStateName As System.Windows.Forms.DataGridTextBoxColumn
-  Private columnDeliveryDetailsCompanyPostcode As System.Windows.Forms.DataGridTextBoxColumn
+  Private columnDeliveryDetailsSuburbPostcode As System.Windows.Forms.DataGridTextBoxColumn
   Private Sub InitializeComponent()
     Me.DeliveryRptViewDataGrid1 = New SelveDor.Components.DeliveryRptViewDataGrid
     CType(Me.DeliveryRptViewDataGrid1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -48,7 +48,7 @@ Partial Class dgDeliveryRptViewUserDataGrid
     Me.columnDeliveryDetailsCompanyAddress = New System.Windows.Forms.DataGridTextBoxColumn
     Me.columnDeliveryDetailsSuburbName = New System.Windows.Forms.DataGridTextBoxColumn
     Me.columnDeliveryDetailsStateName = New System.Windows.Forms.DataGridTextBoxColumn
-    Me.columnDeliveryDetailsCompanyPostcode = New System.Windows.Forms.DataGridTextBoxColumn
+    Me.columnDeliveryDetailsSuburbPostcode = New System.Windows.Forms.DataGridTextBoxColumn
     Me.SuspendLayout()
     '
     'columnDeliveryDetailsDeliveryID
@@ -163,13 +163,13 @@ Partial Class dgDeliveryRptViewUserDataGrid
     Me.columnDeliveryDetailsStateName.Format = " "
     Me.columnDeliveryDetailsStateName.FormatInfo = Nothing
     '
-    'columnDeliveryDetailsCompanyPostcode
+    'columnDeliveryDetailsSuburbPostcode
     '
-    Me.columnDeliveryDetailsCompanyPostcode.HeaderText = "Postcode"
-    Me.columnDeliveryDetailsCompanyPostcode.MappingName = "SuburbPostcode"
-    Me.columnDeliveryDetailsCompanyPostcode.ReadOnly = True
-    Me.columnDeliveryDetailsCompanyPostcode.Width = 80
-    Me.columnDeliveryDetailsCompanyPostcode.Alignment = System.Windows.Forms.HorizontalAlignment.Right
+    Me.columnDeliveryDetailsSuburbPostcode.HeaderText = "Postcode"
+    Me.columnDeliveryDetailsSuburbPostcode.MappingName = "SuburbPostcode"
+    Me.columnDeliveryDetailsSuburbPostcode.ReadOnly = True
+    Me.columnDeliveryDetailsSuburbPostcode.Width = 80
+    Me.columnDeliveryDetailsSuburbPostcode.Alignment = System.Windows.Forms.HorizontalAlignment.Right
     '
     'styleDeliveryDetails
     '
@@ -185,7 +185,7 @@ Partial Class dgDeliveryRptViewUserDataGrid
     Me.styleDeliveryDetails.LinkColor = System.Drawing.Color.Teal
     Me.styleDeliveryDetails.SelectionBackColor = System.Drawing.Color.CadetBlue
     Me.styleDeliveryDetails.SelectionForeColor = System.Drawing.Color.WhiteSmoke
-    Me.styleDeliveryDetails.GridColumnStyles.AddRange(New System.Windows.Forms.DataGridColumnStyle() {Me.columnDeliveryDetailsDeliveryID, Me.columnDeliveryDetailsDeliveryDate, Me.columnDeliveryDetailsCarPlate, Me.columnDeliveryDetailsEmployeeFirstName, Me.columnDeliveryDetailsEmployeeLastName, Me.columnDeliveryDetailsDeliveryPriority, Me.columnDeliveryDetailsDeliveryInstructions, Me.columnDeliveryDetailsOrderID, Me.columnDeliveryDetailsOrderNo, Me.columnDeliveryDetailsCompanyName, Me.columnDeliveryDetailsCompanyAddress, Me.columnDeliveryDetailsSuburbName, Me.columnDeliveryDetailsStateName, Me.columnDeliveryDetailsCompanyPostcode})
+    Me.styleDeliveryDetails.GridColumnStyles.AddRange(New System.Windows.Forms.DataGridColumnStyle() {Me.columnDeliveryDetailsDeliveryID, Me.columnDeliveryDetailsDeliveryDate, Me.columnDeliveryDetailsCarPlate, Me.columnDeliveryDetailsEmployeeFirstName, Me.columnDeliveryDetailsEmployeeLastName, Me.columnDeliveryDetailsDeliveryPriority, Me.columnDeliveryDetailsDeliveryInstructions, Me.columnDeliveryDetailsOrderID, Me.columnDeliveryDetailsOrderNo, Me.columnDeliveryDetailsCompanyName, Me.columnDeliveryDetailsCompanyAddress, Me.columnDeliveryDetailsSuburbName, Me.columnDeliveryDetailsStateName, Me.columnDeliveryDetailsSuburbPostcode})
     '
     'DeliveryRptViewDataGrid1
     '
