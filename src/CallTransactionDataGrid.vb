@@ -51,7 +51,7 @@ Public Class CallTransactionDataGrid
 		Me.dv1.Table = Me.dsCallTransactionDataSet1.CallTransaction
 
 		Me.DataSource = Me.dv1
-		Me.SetGridProperties(CType(Me.daCallTransactionDataAdapter1, IDataAdapter), Me.dsCallTransactionDataSet1)
+		Me.SetGridProperties(Me.daCallTransactionDataAdapter1, Me.dsCallTransactionDataSet1)
 
 		' These are the choices FillMethodsConverter offers for FillMethod. Each name other
 		' than "Fill" must exist as a method on the adapter. Paging also needs a FillPageBy
@@ -185,7 +185,7 @@ Public Class CallTransactionDataGrid
 					' Builds the paged method name from the suffix, so "FillByEmployeeID" becomes
 					' "FillPageByEmployeeID".
 					Dim mi As System.Reflection.MethodInfo = Me.daCallTransactionDataAdapter1.GetType.GetMethod("FillPageBy" + Me.FillMethod.Substring(6))
-					Me.InvokeFillByMethod(Me.FillMethod, CType(Me.daCallTransactionDataAdapter1, System.Data.IDataAdapter), Me.dsCallTransactionDataSet1, mi, 0, Me.PageSize)
+					Me.InvokeFillByMethod(Me.FillMethod, Me.daCallTransactionDataAdapter1, Me.dsCallTransactionDataSet1, mi, 0, Me.PageSize)
 				End If
 			Else
 				If Me.FillMethod = "Fill" Then
@@ -195,7 +195,7 @@ Public Class CallTransactionDataGrid
 					' AmbiguousMatchException if the adapter has more than one overload with
 					' that name.
 					Dim mi As System.Reflection.MethodInfo = Me.daCallTransactionDataAdapter1.GetType.GetMethod(Me.FillMethod)
-					Me.InvokeFillByMethod(Me.FillMethod, CType(Me.daCallTransactionDataAdapter1, System.Data.IDataAdapter), Me.dsCallTransactionDataSet1, mi)
+					Me.InvokeFillByMethod(Me.FillMethod, Me.daCallTransactionDataAdapter1, Me.dsCallTransactionDataSet1, mi)
 				End If
 			End If
 		Catch ex As Deklarit.Exception
@@ -215,7 +215,7 @@ Public Class CallTransactionDataGrid
 				Else
 					' Builds the name the same way as Fill does; keep the two in step.
 					Dim mi As System.Reflection.MethodInfo = Me.daCallTransactionDataAdapter1.GetType.GetMethod("FillPageBy" + Me.FillMethod.Substring(6))
-					Me.InvokeFillByMethod(Me.FillMethod, CType(Me.daCallTransactionDataAdapter1, System.Data.IDataAdapter), Me.dsCallTransactionDataSet1, mi, startRow, Me.PageSize)
+					Me.InvokeFillByMethod(Me.FillMethod, Me.daCallTransactionDataAdapter1, Me.dsCallTransactionDataSet1, mi, startRow, Me.PageSize)
 				End If
 			End If
 		Catch ex As Deklarit.Exception

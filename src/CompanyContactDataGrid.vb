@@ -50,7 +50,7 @@ Public Class CompanyContactDataGrid
 		Me.dv1.Table = Me.dsCompanyContactDataSet1.CompanyContact
 
 		Me.DataSource = Me.dv1
-		Me.SetGridProperties(CType(Me.daCompanyContactDataAdapter1, IDataAdapter), Me.dsCompanyContactDataSet1)
+		Me.SetGridProperties(Me.daCompanyContactDataAdapter1, Me.dsCompanyContactDataSet1)
 
 		' These are the choices FillMethodsConverter offers for FillMethod. Each name other
 		' than "Fill" must exist as a method on the adapter. Paging also needs a FillPageBy
@@ -174,7 +174,7 @@ Public Class CompanyContactDataGrid
 					' Builds the paged method name from the suffix, so "FillByCompanyID" becomes
 					' "FillPageByCompanyID".
 					Dim mi As System.Reflection.MethodInfo = Me.daCompanyContactDataAdapter1.GetType.GetMethod("FillPageBy" + Me.FillMethod.Substring(6))
-					Me.InvokeFillByMethod(Me.FillMethod, CType(Me.daCompanyContactDataAdapter1, System.Data.IDataAdapter), Me.dsCompanyContactDataSet1, mi, 0, Me.PageSize)
+					Me.InvokeFillByMethod(Me.FillMethod, Me.daCompanyContactDataAdapter1, Me.dsCompanyContactDataSet1, mi, 0, Me.PageSize)
 				End If
 			Else
 				If Me.FillMethod = "Fill" Then
@@ -184,7 +184,7 @@ Public Class CompanyContactDataGrid
 					' AmbiguousMatchException if the adapter has more than one overload with
 					' that name.
 					Dim mi As System.Reflection.MethodInfo = Me.daCompanyContactDataAdapter1.GetType.GetMethod(Me.FillMethod)
-					Me.InvokeFillByMethod(Me.FillMethod, CType(Me.daCompanyContactDataAdapter1, System.Data.IDataAdapter), Me.dsCompanyContactDataSet1, mi)
+					Me.InvokeFillByMethod(Me.FillMethod, Me.daCompanyContactDataAdapter1, Me.dsCompanyContactDataSet1, mi)
 				End If
 			End If
 		Catch ex As Deklarit.Exception
@@ -204,7 +204,7 @@ Public Class CompanyContactDataGrid
 				Else
 					' Builds the name the same way as Fill does; keep the two in step.
 					Dim mi As System.Reflection.MethodInfo = Me.daCompanyContactDataAdapter1.GetType.GetMethod("FillPageBy" + Me.FillMethod.Substring(6))
-					Me.InvokeFillByMethod(Me.FillMethod, CType(Me.daCompanyContactDataAdapter1, System.Data.IDataAdapter), Me.dsCompanyContactDataSet1, mi, startRow, Me.PageSize)
+					Me.InvokeFillByMethod(Me.FillMethod, Me.daCompanyContactDataAdapter1, Me.dsCompanyContactDataSet1, mi, startRow, Me.PageSize)
 				End If
 			End If
 		Catch ex As Deklarit.Exception

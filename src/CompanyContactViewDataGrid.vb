@@ -46,7 +46,7 @@ Public Class CompanyContactViewDataGrid
 		Me.dv1.Table = Me.dsCompanyContactViewDataSet1.CompanyContact
 
 		Me.DataSource = Me.dv1
-		Me.SetGridProperties(CType(Me.daCompanyContactViewDataAdapter1, IDataAdapter), Me.dsCompanyContactViewDataSet1)
+		Me.SetGridProperties(Me.daCompanyContactViewDataAdapter1, Me.dsCompanyContactViewDataSet1)
 
 		AddHandler Me.VertScrollBar.ValueChanged, New EventHandler(AddressOf VertScrollBar_ValueChanged)
 	End Sub

@@ -53,7 +53,7 @@ Public Class CompanyDataGrid
 		Me.dv1.Table = Me.dsCompanyDataSet1.Company
 
 		Me.DataSource = Me.dv1
-		Me.SetGridProperties(CType(Me.daCompanyDataAdapter1, IDataAdapter), Me.dsCompanyDataSet1)
+		Me.SetGridProperties(Me.daCompanyDataAdapter1, Me.dsCompanyDataSet1)
 
 		' These are the choices FillMethodsConverter offers for FillMethod. Each name other
 		' than "Fill" must exist as a method on the adapter. Paging also needs a FillPageBy
@@ -207,7 +207,7 @@ Public Class CompanyDataGrid
 					' Builds the paged method name from the suffix, so "FillByGroupID" becomes
 					' "FillPageByGroupID".
 					Dim mi As System.Reflection.MethodInfo = Me.daCompanyDataAdapter1.GetType.GetMethod("FillPageBy" + Me.FillMethod.Substring(6))
-					Me.InvokeFillByMethod(Me.FillMethod, CType(Me.daCompanyDataAdapter1, System.Data.IDataAdapter), Me.dsCompanyDataSet1, mi, 0, Me.PageSize)
+					Me.InvokeFillByMethod(Me.FillMethod, Me.daCompanyDataAdapter1, Me.dsCompanyDataSet1, mi, 0, Me.PageSize)
 				End If
 			Else
 				If Me.FillMethod = "Fill" Then
@@ -217,7 +217,7 @@ Public Class CompanyDataGrid
 					' AmbiguousMatchException if the adapter has more than one overload with
 					' that name.
 					Dim mi As System.Reflection.MethodInfo = Me.daCompanyDataAdapter1.GetType.GetMethod(Me.FillMethod)
-					Me.InvokeFillByMethod(Me.FillMethod, CType(Me.daCompanyDataAdapter1, System.Data.IDataAdapter), Me.dsCompanyDataSet1, mi)
+					Me.InvokeFillByMethod(Me.FillMethod, Me.daCompanyDataAdapter1, Me.dsCompanyDataSet1, mi)
 				End If
 			End If
 		Catch ex As Deklarit.Exception
@@ -237,7 +237,7 @@ Public Class CompanyDataGrid
 				Else
 					' Builds the name the same way as Fill does; keep the two in step.
 					Dim mi As System.Reflection.MethodInfo = Me.daCompanyDataAdapter1.GetType.GetMethod("FillPageBy" + Me.FillMethod.Substring(6))
-					Me.InvokeFillByMethod(Me.FillMethod, CType(Me.daCompanyDataAdapter1, System.Data.IDataAdapter), Me.dsCompanyDataSet1, mi, startRow, Me.PageSize)
+					Me.InvokeFillByMethod(Me.FillMethod, Me.daCompanyDataAdapter1, Me.dsCompanyDataSet1, mi, startRow, Me.PageSize)
 				End If
 			End If
 		Catch ex As Deklarit.Exception

@@ -28,7 +28,7 @@ Public Class EmployeePositionDataGrid
 		dv1 = New DataView
 		dv1.Table = dsEmployeePositionDataSet1.EmployeePosition
 		Me.DataSource = dv1
-		Me.SetGridProperties(CType(daEmployeePositionDataAdapter1, System.Data.IDataAdapter), dsEmployeePositionDataSet1)
+		Me.SetGridProperties(daEmployeePositionDataAdapter1, dsEmployeePositionDataSet1)
 		AddHandler VertScrollBar.ValueChanged, AddressOf VertScrollBar_ValueChanged
 	End Sub
 
@@ -279,7 +279,7 @@ Public Class EmployeeViewDataGrid
 		dv1 = New DataView
 		dv1.Table = dsEmployeeViewDataSet1.Employee
 		Me.DataSource = dv1
-		Me.SetGridProperties(CType(daEmployeeViewDataAdapter1, System.Data.IDataAdapter), dsEmployeeViewDataSet1)
+		Me.SetGridProperties(daEmployeeViewDataAdapter1, dsEmployeeViewDataSet1)
 		AddHandler VertScrollBar.ValueChanged, AddressOf VertScrollBar_ValueChanged
 	End Sub
 
@@ -592,7 +592,7 @@ Public Class GroupDataGrid
 		dv1 = New DataView
 		dv1.Table = dsGroupDataSet1.Group
 		Me.DataSource = dv1
-		Me.SetGridProperties(CType(daGroupDataAdapter1, System.Data.IDataAdapter), dsGroupDataSet1)
+		Me.SetGridProperties(daGroupDataAdapter1, dsGroupDataSet1)
 		AddHandler VertScrollBar.ValueChanged, AddressOf VertScrollBar_ValueChanged
 	End Sub
 

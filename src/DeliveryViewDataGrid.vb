@@ -81,7 +81,7 @@ Public Class DeliveryViewDataGrid
 
         ' Emulation of New Default Form: Initial Defaults Block
 
-        Me.SetGridProperties(DirectCast(Me.daDeliveryViewDataAdapter1, IDataAdapter), Me.dsDeliveryViewDataSet1)
+        Me.SetGridProperties(Me.daDeliveryViewDataAdapter1, Me.dsDeliveryViewDataSet1)
 
         ' Emulation of New Default Form: Custom Block
 
@@ -292,14 +292,14 @@ Public Class DeliveryViewDataGrid
 
         ' Every column in this view is read-only, and widths are fixed in pixels.
         cs = New DataGridTextBoxColumn
-        DirectCast(cs, DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right
+        cs.Alignment = HorizontalAlignment.Right
         cs.HeaderText = "Delivery ID"
         cs.MappingName = "DeliveryID"
         cs.ReadOnly = True
         cs.Width = 99
         ts.GridColumnStyles.Add(cs)
         cs = New DataGridTextBoxColumn
-        DirectCast(cs, DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right
+        cs.Alignment = HorizontalAlignment.Right
         cs.HeaderText = "Vehicle ID"
         cs.MappingName = "VehicleID"
         cs.ReadOnly = True
@@ -312,7 +312,7 @@ Public Class DeliveryViewDataGrid
         cs.Width = 450
         ts.GridColumnStyles.Add(cs)
         cs = New DataGridTextBoxColumn
-        DirectCast(cs, DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right
+        cs.Alignment = HorizontalAlignment.Right
         cs.HeaderText = "Employee ID"
         cs.MappingName = "EmployeeID"
         cs.ReadOnly = True
@@ -339,7 +339,7 @@ Public Class DeliveryViewDataGrid
         cs.Width = 117
         ts.GridColumnStyles.Add(cs)
         cs = New DataGridTextBoxColumn
-        DirectCast(cs, DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right
+        cs.Alignment = HorizontalAlignment.Right
         cs.HeaderText = "Order ID"
         cs.MappingName = "OrderID"
         cs.ReadOnly = True
@@ -352,7 +352,7 @@ Public Class DeliveryViewDataGrid
         cs.Width = 90
         ts.GridColumnStyles.Add(cs)
         cs = New DataGridTextBoxColumn
-        DirectCast(cs, DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right
+        cs.Alignment = HorizontalAlignment.Right
         cs.HeaderText = "Company ID"
         cs.MappingName = "CompanyID"
         cs.ReadOnly = True
@@ -371,7 +371,7 @@ Public Class DeliveryViewDataGrid
         cs.Width = 450
         ts.GridColumnStyles.Add(cs)
         cs = New DataGridTextBoxColumn
-        DirectCast(cs, DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right
+        cs.Alignment = HorizontalAlignment.Right
         cs.HeaderText = "Suburb ID"
         cs.MappingName = "SuburbID"
         cs.ReadOnly = True
@@ -384,7 +384,7 @@ Public Class DeliveryViewDataGrid
         cs.Width = 450
         ts.GridColumnStyles.Add(cs)
         cs = New DataGridTextBoxColumn
-        DirectCast(cs, DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right
+        cs.Alignment = HorizontalAlignment.Right
         cs.HeaderText = "State ID"
         cs.MappingName = "StateID"
         cs.ReadOnly = True
@@ -403,7 +403,7 @@ Public Class DeliveryViewDataGrid
         cs.Width = 135
         ts.GridColumnStyles.Add(cs)
         cs = New DataGridTextBoxColumn
-        DirectCast(cs, DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right
+        cs.Alignment = HorizontalAlignment.Right
         ' F2 shows two decimals, so 12.5 displays as 12.50.
         DirectCast(cs, DataGridTextBoxColumn).Format = "F2"
         cs.HeaderText = "Order Total Weight"
@@ -412,7 +412,7 @@ Public Class DeliveryViewDataGrid
         cs.Width = 162
         ts.GridColumnStyles.Add(cs)
         cs = New DataGridTextBoxColumn
-        DirectCast(cs, DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right
+        cs.Alignment = HorizontalAlignment.Right
         DirectCast(cs, DataGridTextBoxColumn).Format = "F2"
         cs.HeaderText = "Order Total Cost"
         cs.MappingName = "OrderTotalCost"
@@ -432,7 +432,7 @@ Public Class DeliveryViewDataGrid
         cs.Width = 126
         ts.GridColumnStyles.Add(cs)
         cs = New DataGridTextBoxColumn
-        DirectCast(cs, DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right
+        cs.Alignment = HorizontalAlignment.Right
         cs.HeaderText = "Delivery Priority"
         cs.MappingName = "DeliveryPriority"
         cs.ReadOnly = True

@@ -79,7 +79,7 @@ Public Class EmployeeDataGrid
 
         ' Emulation of New Default Form: Initial Defaults Block
 
-        Me.SetGridProperties(DirectCast(Me.daEmployeeDataAdapter1, IDataAdapter), Me.dsEmployeeDataSet1)
+        Me.SetGridProperties(Me.daEmployeeDataAdapter1, Me.dsEmployeeDataSet1)
 
         ' Names offered for FillMethod. Each one other than "Fill" must begin with the six
         ' characters "FillBy", because the paged method name is built by dropping them.
@@ -249,7 +249,7 @@ Public Class EmployeeDataGrid
                     ' ArgumentOutOfRangeException, which the catch below does not handle.
                     Dim MethodName As String = "FillPageBy" & (Me.FillMethod.Substring(6))
                     Dim mi As MethodInfo = daEmployeeDataAdapter1.GetType.GetMethod(MethodName)
-                    Me.InvokeFillByMethod(Me.FillMethod, DirectCast(daEmployeeDataAdapter1, IDataAdapter), Me.dsEmployeeDataSet1, mi, 0, Me.PageSize)
+                    Me.InvokeFillByMethod(Me.FillMethod, daEmployeeDataAdapter1, Me.dsEmployeeDataSet1, mi, 0, Me.PageSize)
                 End If
 
             Else
@@ -261,7 +261,7 @@ Public Class EmployeeDataGrid
                     ' only at public methods of the adapter's runtime type and throws
                     ' AmbiguousMatchException if that name is overloaded.
                     Dim mi As MethodInfo = daEmployeeDataAdapter1.GetType.GetMethod(Me.FillMethod)
-                    Me.InvokeFillByMethod(Me.FillMethod, DirectCast(daEmployeeDataAdapter1, IDataAdapter), Me.dsEmployeeDataSet1, mi)
+                    Me.InvokeFillByMethod(Me.FillMethod, daEmployeeDataAdapter1, Me.dsEmployeeDataSet1, mi)
                 End If
 
             End If
@@ -289,7 +289,7 @@ Public Class EmployeeDataGrid
                     Dim MethodName As String = "FillPageBy" & Me.FillMethod.Substring(6)
                     Dim mi As MethodInfo = daEmployeeDataAdapter1.GetType.GetMethod(MethodName)
 
-                    InvokeFillByMethod(Me.FillMethod, DirectCast(daEmployeeDataAdapter1, IDataAdapter), Me.dsEmployeeDataSet1, mi, startRow, Me.PageSize)
+                    InvokeFillByMethod(Me.FillMethod, daEmployeeDataAdapter1, Me.dsEmployeeDataSet1, mi, startRow, Me.PageSize)
                 End If
 
             End If
@@ -364,7 +364,7 @@ Public Class EmployeeDataGrid
         cs.Width = 135
         ts.GridColumnStyles.Add(cs)
         cs = New DataGridTextBoxColumn
-        DirectCast(cs, DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right
+        cs.Alignment = HorizontalAlignment.Right
         cs.HeaderText = "Employee Position ID"
         cs.MappingName = "EmployeePositionID"
         cs.ReadOnly = False
@@ -392,7 +392,7 @@ Public Class EmployeeDataGrid
         cs.Width = 450
         ts.GridColumnStyles.Add(cs)
         cs = New DataGridTextBoxColumn
-        DirectCast(cs, DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right
+        cs.Alignment = HorizontalAlignment.Right
         cs.HeaderText = "Security Level ID"
         cs.MappingName = "SecurityLevelID"
         cs.ReadOnly = False

@@ -335,7 +335,7 @@ Public Class LogDataGrid : Inherits Deklarit.Components.DeklaritDataGrid
         Dim columnStyle As DataGridColumnStyle = Nothing
 
         columnStyle = New DataGridTextBoxColumn()
-        CType(columnStyle, DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right
+        columnStyle.Alignment = HorizontalAlignment.Right
         columnStyle.HeaderText = "Log ID"
 
         ' Each MappingName must match a column of the Log table. A column style whose name
@@ -361,7 +361,7 @@ Public Class LogDataGrid : Inherits Deklarit.Components.DeklaritDataGrid
         dataGrid1TableStyle.GridColumnStyles.Add(columnStyle)
 
         columnStyle = New DataGridTextBoxColumn()
-        CType(columnStyle, DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right
+        columnStyle.Alignment = HorizontalAlignment.Right
         columnStyle.HeaderText = "Log Type ID"
 
         columnStyle.MappingName = "fldLogTypeID"
@@ -391,7 +391,7 @@ Public Class LogDataGrid : Inherits Deklarit.Components.DeklaritDataGrid
         dataGrid1TableStyle.GridColumnStyles.Add(columnStyle)
 
         columnStyle = New DataGridTextBoxColumn()
-        CType(columnStyle, DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right
+        columnStyle.Alignment = HorizontalAlignment.Right
         columnStyle.HeaderText = "Employee ID"
 
         columnStyle.MappingName = "EmployeeID"

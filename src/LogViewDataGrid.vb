@@ -310,7 +310,7 @@ Public Class LogViewDataGrid : Inherits Deklarit.Components.DeklaritDataGrid
         Dim columnStyle As DataGridColumnStyle = Nothing
 
         columnStyle = New DataGridTextBoxColumn()
-        CType(columnStyle, DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right
+        columnStyle.Alignment = HorizontalAlignment.Right
         columnStyle.HeaderText = "fld Log ID"
 
         columnStyle.MappingName = "fldLogID"
@@ -335,7 +335,7 @@ Public Class LogViewDataGrid : Inherits Deklarit.Components.DeklaritDataGrid
         dataGrid1TableStyle.GridColumnStyles.Add(columnStyle)
 
         columnStyle = New DataGridTextBoxColumn()
-        CType(columnStyle, DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right
+        columnStyle.Alignment = HorizontalAlignment.Right
         columnStyle.HeaderText = "fld Log Type ID"
 
         columnStyle.MappingName = "fldLogTypeID"
@@ -354,7 +354,7 @@ Public Class LogViewDataGrid : Inherits Deklarit.Components.DeklaritDataGrid
         dataGrid1TableStyle.GridColumnStyles.Add(columnStyle)
 
         columnStyle = New DataGridTextBoxColumn()
-        CType(columnStyle, DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right
+        columnStyle.Alignment = HorizontalAlignment.Right
         columnStyle.HeaderText = "Employee ID"
 
         columnStyle.MappingName = "EmployeeID"

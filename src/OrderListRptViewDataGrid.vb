@@ -153,7 +153,7 @@ End Sub
 
 Public Sub CreateGridTablesStyles()
 If CreateTableStyles Then
-SetDataGridStyle(CType(Me, DataGrid))
+SetDataGridStyle(Me)
 End If
 End Sub
 
@@ -245,21 +245,21 @@ Dim tableStyle As DataGridTableStyle = new DataGridTableStyle()
 Dim columnStyle As DataGridColumnStyle = Nothing
 
         columnStyle = new DataGridTextBoxColumn()
-CType((columnStyle), DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right 
+columnStyle.Alignment = HorizontalAlignment.Right 
 columnStyle.HeaderText = "Order ID" 
 columnStyle.MappingName = "OrderID" 
 columnStyle.ReadOnly = True 
 columnStyle.Width = 72 
 tableStyle.GridColumnStyles.Add(columnStyle)
         columnStyle = new DataGridTextBoxColumn()
-CType((columnStyle), DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right 
+columnStyle.Alignment = HorizontalAlignment.Right 
 columnStyle.HeaderText = "Employee ID" 
 columnStyle.MappingName = "EmployeeID" 
 columnStyle.ReadOnly = True 
 columnStyle.Width = 99 
 tableStyle.GridColumnStyles.Add(columnStyle)
         columnStyle = new DataGridTextBoxColumn()
-CType((columnStyle), DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right 
+columnStyle.Alignment = HorizontalAlignment.Right 
 columnStyle.HeaderText = "Company ID" 
 columnStyle.MappingName = "CompanyID" 
 columnStyle.ReadOnly = True 
@@ -346,7 +346,7 @@ columnStyle.ReadOnly = True
 columnStyle.Width = 126 
 tableStyle.GridColumnStyles.Add(columnStyle)
         columnStyle = new DataGridTextBoxColumn()
-CType((columnStyle), DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right 
+columnStyle.Alignment = HorizontalAlignment.Right 
 columnStyle.HeaderText = "Product ID" 
 columnStyle.MappingName = "ProductID" 
 columnStyle.ReadOnly = True 
@@ -388,7 +388,7 @@ columnStyle.ReadOnly = True
 columnStyle.Width = 450 
 tableStyle.GridColumnStyles.Add(columnStyle)
         columnStyle = new DataGridTextBoxColumn()
-CType((columnStyle), DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right 
+columnStyle.Alignment = HorizontalAlignment.Right 
 Dim textColumn As DataGridTextBoxColumn = columnStyle
 ' F2 shows two decimals, so 3.5 appears as 3.50.
 textColumn.Format = "F2"
@@ -398,7 +398,7 @@ columnStyle.ReadOnly = True
 columnStyle.Width = 135 
 tableStyle.GridColumnStyles.Add(columnStyle)
         columnStyle = new DataGridTextBoxColumn()
-CType((columnStyle), DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right 
+columnStyle.Alignment = HorizontalAlignment.Right 
 ' The same variable is reused to set F2 on quantity, total and weight, so those
 ' columns also show two decimals.
 textColumn = columnStyle
@@ -409,7 +409,7 @@ columnStyle.ReadOnly = True
 columnStyle.Width = 117 
 tableStyle.GridColumnStyles.Add(columnStyle)
         columnStyle = new DataGridTextBoxColumn()
-CType((columnStyle), DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right 
+columnStyle.Alignment = HorizontalAlignment.Right 
 textColumn = columnStyle
 textColumn.Format = "F2"
 columnStyle.HeaderText = "Item Total Price" 
@@ -418,7 +418,7 @@ columnStyle.ReadOnly = True
 columnStyle.Width = 144 
 tableStyle.GridColumnStyles.Add(columnStyle)
         columnStyle = new DataGridTextBoxColumn()
-CType((columnStyle), DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right 
+columnStyle.Alignment = HorizontalAlignment.Right 
 textColumn = columnStyle
 textColumn.Format = "F2"
 columnStyle.HeaderText = "Order Item Weight" 

@@ -151,7 +151,7 @@ End Sub
 
 Public Sub CreateGridTablesStyles()
 If CreateTableStyles Then
-SetDataGridStyle(CType(Me, DataGrid))
+SetDataGridStyle(Me)
 End If
 End Sub
 
@@ -239,21 +239,21 @@ Dim tableStyle As DataGridTableStyle = new DataGridTableStyle()
 Dim columnStyle As DataGridColumnStyle = Nothing
 
         columnStyle = new DataGridTextBoxColumn()
-CType((columnStyle), DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right 
+columnStyle.Alignment = HorizontalAlignment.Right 
 columnStyle.HeaderText = "Order ID" 
 columnStyle.MappingName = "OrderID" 
 columnStyle.ReadOnly = True 
 columnStyle.Width = 72 
 tableStyle.GridColumnStyles.Add(columnStyle)
         columnStyle = new DataGridTextBoxColumn()
-CType((columnStyle), DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right 
+columnStyle.Alignment = HorizontalAlignment.Right 
 columnStyle.HeaderText = "Employee ID" 
 columnStyle.MappingName = "EmployeeID" 
 columnStyle.ReadOnly = True 
 columnStyle.Width = 99 
 tableStyle.GridColumnStyles.Add(columnStyle)
         columnStyle = new DataGridTextBoxColumn()
-CType((columnStyle), DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right 
+columnStyle.Alignment = HorizontalAlignment.Right 
 columnStyle.HeaderText = "Company ID" 
 columnStyle.MappingName = "CompanyID" 
 columnStyle.ReadOnly = True 
@@ -340,7 +340,7 @@ columnStyle.ReadOnly = True
 columnStyle.Width = 126 
 tableStyle.GridColumnStyles.Add(columnStyle)
         columnStyle = new DataGridTextBoxColumn()
-CType((columnStyle), DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right 
+columnStyle.Alignment = HorizontalAlignment.Right 
 columnStyle.HeaderText = "Product ID" 
 columnStyle.MappingName = "ProductID" 
 columnStyle.ReadOnly = True 
@@ -389,7 +389,7 @@ columnStyle.ReadOnly = True
 columnStyle.Width = 450 
 tableStyle.GridColumnStyles.Add(columnStyle)
         columnStyle = new DataGridTextBoxColumn()
-CType((columnStyle), DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right 
+columnStyle.Alignment = HorizontalAlignment.Right 
 Dim textColumn As DataGridTextBoxColumn = columnStyle
 ' F2 fixes two decimals, for example 12 shows as 12.00.
 textColumn.Format = "F2"
@@ -399,7 +399,7 @@ columnStyle.ReadOnly = True
 columnStyle.Width = 135 
 tableStyle.GridColumnStyles.Add(columnStyle)
         columnStyle = new DataGridTextBoxColumn()
-CType((columnStyle), DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right 
+columnStyle.Alignment = HorizontalAlignment.Right 
 ' The variable is reused so that quantity, total and weight all get the F2 format too.
 textColumn = columnStyle
 textColumn.Format = "F2"
@@ -409,7 +409,7 @@ columnStyle.ReadOnly = True
 columnStyle.Width = 117 
 tableStyle.GridColumnStyles.Add(columnStyle)
         columnStyle = new DataGridTextBoxColumn()
-CType((columnStyle), DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right 
+columnStyle.Alignment = HorizontalAlignment.Right 
 textColumn = columnStyle
 textColumn.Format = "F2"
 columnStyle.HeaderText = "Item Total Price" 
@@ -418,7 +418,7 @@ columnStyle.ReadOnly = True
 columnStyle.Width = 144 
 tableStyle.GridColumnStyles.Add(columnStyle)
         columnStyle = new DataGridTextBoxColumn()
-CType((columnStyle), DataGridTextBoxColumn).Alignment = HorizontalAlignment.Right 
+columnStyle.Alignment = HorizontalAlignment.Right 
 textColumn = columnStyle
 textColumn.Format = "F2"
 columnStyle.HeaderText = "Order Item Weight" 

@@ -229,7 +229,7 @@ Partial Public Class ProductCompanyTypeViewDataGrid
     myTableStyle.GridColumnStyles.Add(myGridColumn)
 
     myGridColumn = New System.Windows.Forms.DataGridTextBoxColumn()
-    CType(myGridColumn, System.Windows.Forms.DataGridTextBoxColumn).Alignment = System.Windows.Forms.HorizontalAlignment.Right
+    myGridColumn.Alignment = System.Windows.Forms.HorizontalAlignment.Right
     myGridColumn.HeaderText = "Product EAN Barcode"
     myGridColumn.MappingName = "ProductEANBarcode"
     myGridColumn.ReadOnly = True
@@ -274,7 +274,7 @@ Partial Public Class ProductCompanyTypeViewDataGrid
 
 
     myGridColumn = New System.Windows.Forms.DataGridTextBoxColumn()
-    CType(myGridColumn, System.Windows.Forms.DataGridTextBoxColumn).Alignment = System.Windows.Forms.HorizontalAlignment.Right
+    myGridColumn.Alignment = System.Windows.Forms.HorizontalAlignment.Right
     myTextColumn = CType(myGridColumn, System.Windows.Forms.DataGridTextBoxColumn)
     ' "F2" shows two decimals, so 12.5 appears as 12.50, with the decimal separator of the current
     ' culture.

@@ -44,7 +44,7 @@ Public Class ProductSearchView2DataGrid
         ' The grid shows rows through dv1, so a sort or row filter set on DataView changes
         ' what the grid displays.
         MyBase.DataSource = dv1
-        SetGridProperties(CType(daProductSearchView2DataAdapter1, IDataAdapter), dsProductSearchView2DataSet1)
+        SetGridProperties(daProductSearchView2DataAdapter1, dsProductSearchView2DataSet1)
 
         ' Scroll Event
         AddHandler Me.VertScrollBar.ValueChanged, AddressOf VertScrollBar_ValueChanged

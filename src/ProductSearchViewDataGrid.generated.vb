@@ -45,7 +45,7 @@ Public Class ProductSearchViewDataGrid
         ' The grid shows rows through dv1, so a sort or row filter set on DataView changes
         ' what the grid displays.
         MyBase.DataSource = dv1
-        SetGridProperties(CType(daProductSearchViewDataAdapter1, IDataAdapter), dsProductSearchViewDataSet1)
+        SetGridProperties(daProductSearchViewDataAdapter1, dsProductSearchViewDataSet1)
 
         ' Scroll Event
         AddHandler Me.VertScrollBar.ValueChanged, AddressOf VertScrollBar_ValueChanged

@@ -165,7 +165,7 @@ Public Class ProductTypeDataGrid
             End If
             ' Rows are cleared and the page offset is reset together. ReFill counts its start
             ' rows from this fresh start.
-            DirectCast(dsProductTypeDataSet1, DataSet).Clear()
+            dsProductTypeDataSet1.Clear()
             m_StartRow = 0
 
             If FillByPage Then

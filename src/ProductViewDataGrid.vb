@@ -41,7 +41,7 @@ Public Class ProductViewDataGrid
         If DataAdapterFactory.Provider Is Nothing Then
             ' Provider is shared, so the first grid to get here sets it for every later grid.
             ' A provider already set elsewhere is kept.
-            DataAdapterFactory.Provider = DirectCast(New SMS.SimpleDataAdapterFactory(), IDataAdapterFactory)
+            DataAdapterFactory.Provider = New SMS.SimpleDataAdapterFactory()
         End If
         '******************************************************************************
         ' Create New DataAdapters and DataSets
@@ -244,7 +244,7 @@ Public Class ProductViewDataGrid
             End If
             ' Rows are cleared and the page offset is reset together. ReFill counts its start
             ' rows from this fresh start.
-            DirectCast(dsProductViewDataSet1, DataSet).Clear()
+            dsProductViewDataSet1.Clear()
             m_StartRow = 0
 
             If FillByPage Then

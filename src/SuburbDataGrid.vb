@@ -254,7 +254,7 @@ Public Class SuburbDataGrid
             If (myBar.Value + myBar.LargeChange) >= myBar.Maximum Then
                 ' Each bottom hit moves one page further, so with the default page size the start
                 ' row goes 0, 60, 120.
-                m_StartRow = CInt(m_startRow + m_pageSize)
+                m_StartRow = m_startRow + m_pageSize
                 ReFill(m_StartRow)
             End If
             ' Puts the thumb back where the user left it after the appended rows resize the bar.

@@ -220,7 +220,7 @@ Public Class SuburbSearchDataGrid
             If (myBar.Value + myBar.LargeChange) >= myBar.Maximum Then
                 ' Advances by one page per bottom hit, so the start row goes 0, 60, 120 with the
                 ' default page size.
-                m_StartRow = CInt(m_startRow + m_pageSize)
+                m_StartRow = m_startRow + m_pageSize
                 ReFill(m_startRow)
             End If
             ' Restores the thumb position after the appended rows change the bar's range.

@@ -104,7 +104,7 @@ Partial Public Class dgCompanyUserDataGrid
             Return DataGrid.FillByStateIDstateID
         End Get
         Set(ByVal Value As Integer)
-            DataGrid.FillByStateIDstateID = CType(Value, Integer)
+            DataGrid.FillByStateIDstateID = Value
         End Set
     End Property
     <System.ComponentModel.Category("Deklarit Work With ")> _
@@ -113,7 +113,7 @@ Partial Public Class dgCompanyUserDataGrid
             Return DataGrid.FillBySuburbIDsuburbID
         End Get
         Set(ByVal Value As Integer)
-            DataGrid.FillBySuburbIDsuburbID = CType(Value, Integer)
+            DataGrid.FillBySuburbIDsuburbID = Value
         End Set
     End Property
 
