@@ -327,9 +327,8 @@ Public Class CompanyExceptionsDataGrid
 
         columnStyle = New DataGridTextBoxColumn
         columnStyle.Alignment = HorizontalAlignment.Right
-        Dim cs_ExceptionPrice As DataGridTextBoxColumn = CType(columnStyle, DataGridTextBoxColumn)
         ' Two decimals, so 12.5 shows as 12.50.
-        cs_ExceptionPrice.Format = "F2"
+        CType(columnStyle, DataGridTextBoxColumn).Format = "F2"
         columnStyle.HeaderText = "Exception Price"
         columnStyle.MappingName = "ExceptionPrice"
         columnStyle.ReadOnly = True

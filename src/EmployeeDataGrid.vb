@@ -247,8 +247,7 @@ Public Class EmployeeDataGrid
                     ' "FillBySecurityLevelID" becomes "FillPageBySecurityLevelID". A FillMethod
                     ' shorter than six characters makes Substring throw
                     ' ArgumentOutOfRangeException, which the catch below does not handle.
-                    Dim MethodName As String = "FillPageBy" & (Me.FillMethod.Substring(6))
-                    Dim mi As MethodInfo = daEmployeeDataAdapter1.GetType.GetMethod(MethodName)
+                    Dim mi As MethodInfo = daEmployeeDataAdapter1.GetType.GetMethod("FillPageBy" & Me.FillMethod.Substring(6))
                     Me.InvokeFillByMethod(Me.FillMethod, daEmployeeDataAdapter1, Me.dsEmployeeDataSet1, mi, 0, Me.PageSize)
                 End If
 
@@ -286,8 +285,7 @@ Public Class EmployeeDataGrid
                 If Me.FillMethod = "Fill" Then
                     daEmployeeDataAdapter1.FillPage(dsEmployeeDataSet1, startRow, Me.PageSize)
                 Else
-                    Dim MethodName As String = "FillPageBy" & Me.FillMethod.Substring(6)
-                    Dim mi As MethodInfo = daEmployeeDataAdapter1.GetType.GetMethod(MethodName)
+                    Dim mi As MethodInfo = daEmployeeDataAdapter1.GetType.GetMethod("FillPageBy" & Me.FillMethod.Substring(6))
 
                     InvokeFillByMethod(Me.FillMethod, daEmployeeDataAdapter1, Me.dsEmployeeDataSet1, mi, startRow, Me.PageSize)
                 End If

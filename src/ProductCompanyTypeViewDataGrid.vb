@@ -213,7 +213,6 @@ Partial Public Class ProductCompanyTypeViewDataGrid
     myTableStyle.MappingName = "Product"
 
     ' Creates a DataGridTextBoxColumn object.
-    Dim myTextColumn As System.Windows.Forms.DataGridTextBoxColumn
 
     ' Creates a DataGridColumn object.
     Dim myGridColumn As System.Windows.Forms.DataGridColumnStyle = Nothing
@@ -275,10 +274,9 @@ Partial Public Class ProductCompanyTypeViewDataGrid
 
     myGridColumn = New System.Windows.Forms.DataGridTextBoxColumn()
     myGridColumn.Alignment = System.Windows.Forms.HorizontalAlignment.Right
-    myTextColumn = CType(myGridColumn, System.Windows.Forms.DataGridTextBoxColumn)
     ' "F2" shows two decimals, so 12.5 appears as 12.50, with the decimal separator of the current
     ' culture.
-    myTextColumn.Format = "F2"
+    CType(myGridColumn, System.Windows.Forms.DataGridTextBoxColumn).Format = "F2"
     myGridColumn.HeaderText = "Product Price"
     myGridColumn.MappingName = "ProductPrice"
     myGridColumn.ReadOnly = True

@@ -365,8 +365,7 @@ Public Class SpecialsDataGrid
 
         columnStyle = New System.Windows.Forms.DataGridTextBoxColumn
         columnStyle.Alignment = System.Windows.Forms.HorizontalAlignment.Right
-        Dim textBoxColumn As System.Windows.Forms.DataGridTextBoxColumn = CType(columnStyle, System.Windows.Forms.DataGridTextBoxColumn)
-        textBoxColumn.Format = "F2"
+        CType(columnStyle, System.Windows.Forms.DataGridTextBoxColumn).Format = "F2"
         columnStyle.HeaderText = "Special Price"
         columnStyle.MappingName = "SpecialPrice"
         columnStyle.ReadOnly = False

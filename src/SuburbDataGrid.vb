@@ -286,9 +286,7 @@ Public Class SuburbDataGrid
         tableStyle1.MappingName = "Suburb"
 
         Dim textColumn As DataGridTextBoxColumn
-        Dim columnStyle As DataGridColumnStyle
 
-        columnStyle = Nothing
         'Text Column
         textColumn = New DataGridTextBoxColumn
         textColumn.HeaderText = "Suburb Name"
